@@ -1,5 +1,22 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmDBEingabe
     Inherits System.Windows.Forms.Form
+
+    Public Sub New()
+        InitializeComponent()
+        Me.Icon = My.Resources.RENBEDORIcon
+    End Sub
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    Private components As System.ComponentModel.IContainer
 
     Friend WithEvents butPfadSuchen As Infragistics.Win.Misc.UltraButton
     Friend WithEvents panEinzelplatz As System.Windows.Forms.Panel
@@ -64,4 +81,36 @@ Partial Class frmDBEingabe
     Friend WithEvents lblLokaleDB As System.Windows.Forms.Label
     Friend WithEvents lblBezeichnung As System.Windows.Forms.Label
     Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents dgLizenzen As C1.Win.C1TrueDBGrid.C1TrueDBGrid
+    Friend WithEvents UltraButton3 As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents UltraButton4 As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents butLizenzDelete As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents butLizenzNeu As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents dtpStartzeit As System.Windows.Forms.DateTimePicker
+    Friend WithEvents txtLizenzkeyZusatz As System.Windows.Forms.TextBox
+    Friend WithEvents txtName As System.Windows.Forms.TextBox
+    Friend WithEvents txtOrt As System.Windows.Forms.TextBox
+    Friend WithEvents lblOrt As System.Windows.Forms.Label
+    Friend WithEvents lblFreischaltung As System.Windows.Forms.Label
+    Friend WithEvents txtLizenzkey As System.Windows.Forms.TextBox
+    Friend WithEvents txtFreischaltung As System.Windows.Forms.TextBox
+    Friend WithEvents butAutomatischeAktivierung As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents lblRechnerID As System.Windows.Forms.Label
+    Friend WithEvents lbName As System.Windows.Forms.Label
+    Friend WithEvents txtIDMachine As System.Windows.Forms.TextBox
+    Friend WithEvents lblRegistrierung As System.Windows.Forms.Label
+    Friend WithEvents txtRegistrierung As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lblLizenzkey As System.Windows.Forms.Label
+    Friend WithEvents butClipboardLizenz As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents butAktivierung As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents butManuelleAktivierung As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents butProxy As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents UltraTabPageControl2 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txtLastDBPfad As System.Windows.Forms.TextBox
+    Friend WithEvents butSchreiben As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents butBeenden As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents UltraTabControl1 As Infragistics.Win.UltraWinTabControl.UltraTabControl
+    Friend WithEvents UltraTabSharedControlsPage1 As Infragistics.Win.UltraWinTabControl.UltraTabSharedControlsPage
 End Class

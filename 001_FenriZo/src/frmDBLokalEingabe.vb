@@ -69,7 +69,7 @@ Public Class frmDBLokalEingabe
         Dim dbConn As System.Data.OleDb.OleDbConnection
         Dim strConnection As String
         'anmelden
-        strConnection = "Provider='Microsoft.Jet.OLEDB.4.0';Jet OLEDB:Database Password='DB_PASSWORD_PLACEHOLDER';Jet OLEDB:Database Locking Mode=0;Data Source='" & txtPfad.Text & "\RENBEDOR.fgd';"
+        strConnection = "Provider='Microsoft.Jet.OLEDB.4.0';Jet OLEDB:Database Password='DB_PASSWORD_PLACEHOLDER';Jet OLEDB:Database Locking Mode=0;Data Source='" & txtPfad.Text & "\RENBEDOR3.fgd';"
         dbConn = New System.Data.OleDb.OleDbConnection(strConnection)
 
         Try
@@ -174,7 +174,7 @@ Public Class frmDBLokalEingabe
         Dim dbConn As System.Data.OleDb.OleDbConnection
 
         Dim strConnection As String
-        strConnection = "Provider='Microsoft.Jet.OLEDB.4.0';Jet OLEDB:Database Password='DB_PASSWORD_PLACEHOLDER';Jet OLEDB:Database Locking Mode=0;Data Source='" & txtPfad.Text & "\RENBEDOR.fgd';"
+        strConnection = "Provider='Microsoft.Jet.OLEDB.4.0';Jet OLEDB:Database Password='DB_PASSWORD_PLACEHOLDER';Jet OLEDB:Database Locking Mode=0;Data Source='" & txtPfad.Text & "\RENBEDOR3.fgd';"
         dbConn = New System.Data.OleDb.OleDbConnection(strConnection)
 
         Try
@@ -468,7 +468,7 @@ Public Class frmDBLokalEingabe
         End If
 
         'lizenzverarbeitung
-        Dim frmLizenz As New frmDBLokalLizenzEingabe
+        Dim frmLizenz As New frmDBEingabe
         ' The licence dialog sets IDHaupt to a non-empty value to signal a change. Only then is
         ' the table saved and the grid reloaded.
         Dim aktGeaendertLizenz = New clsGeaendert("", "", "", "")
@@ -523,10 +523,10 @@ Public Class frmDBLokalEingabe
 
     Private Sub butProxy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butProxy.Click
         'Proxy
-        openProxy()
+        openProxy(Me)
     End Sub
 
-    Private Sub openProxy()
+    Friend Shared Sub openProxy(ByVal frmOwner As IWin32Window)
         Dim frmOPT As New frmOPTKonfiguration
         frmOPT.FormBorderStyle = Windows.Forms.FormBorderStyle.FixedDialog
         frmOPT.MaximizeBox = False
@@ -534,6 +534,6 @@ Public Class frmDBLokalEingabe
         frmOPT.ShowInTaskbar = False
         frmOPT.ControlBox = False
         frmOPT.StartPosition = FormStartPosition.CenterParent
-        frmOPT.ShowDialog(Me)
+        frmOPT.ShowDialog(frmOwner)
     End Sub
 End Class

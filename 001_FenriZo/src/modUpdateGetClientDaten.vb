@@ -268,7 +268,7 @@ Module modUpdateGetClientDaten
 
             daData.Fill(dsUpdate, "staProduktVersionen")
 
-            ' Holds the hash of the local file named in DateiLink once MakeLocalMD5 has run.
+            ' Holds the hash of the local file named in DateiDatei once MakeLocalMD5 has run.
             dsUpdate.Tables("staProduktVersionen").Columns.Add("md5FGDCheck", Type.GetType("System.String"))
 
 
@@ -467,9 +467,9 @@ Module modUpdateGetClientDaten
                 lCountProzess = lCountProzess + 1
                 strDateinameMD5 = ""
                 strDateinameOld = ""
-                ' Versions take their file name from DateiLink; all other tables use ArtikelDatei.
-                If Not IsDBNull(dr.Item("DateiLink")) Then
-                    strDateinameOld = dr.Item("DateiLink")
+                ' Versions take their file name from DateiDatei; all other tables use ArtikelDatei.
+                If Not IsDBNull(dr.Item("DateiDatei")) Then
+                    strDateinameOld = dr.Item("DateiDatei")
                 End If
                 dr.BeginEdit()
                 If strDateinameOld <> "" Then

@@ -1,0 +1,5 @@
+''' <summary>
+''' Fortschritt der Prüfsummen der lokalen Dateien (pgbDetail, lblNachrichten).
+''' </summary>
+Public Class frmMD5Fortschritt
+End Class

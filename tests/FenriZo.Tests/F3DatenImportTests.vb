@@ -1,0 +1,71 @@
+Imports System.IO
+Imports Mono.Data.Sqlite
+
+' F3: the import of a source folder into a new data folder, as frmFileCopy runs it.
+Public Class F3DatenImportTests
+
+    <Fact>
+    Public Sub frmFileCopy_kopiert_Quellordner_uebernimmt_TEMP_Daten_und_fuellt_RENBEDOR3()
+        Dim strQuelle As String = NeuerOrdner(), strPfad As String = NeuerOrdner()
+        Dim strAlt As String = Vorlage("RENBEDOR2")
+        File.Copy(strAlt, Path.Combine(strQuelle, "RENBEDOR.fgd"))
+        File.Copy(strAlt, Path.Combine(strQuelle, "RENBEDOR2.fgd"))
+        File.Copy(strAlt, Path.Combine(strQuelle, "TEMPFSV2.fgd"))
+        MakeExtractDB("FSVIG", strQuelle, "TEMPFSVIG.fgd")
+        MakeExtractDB("FSVIS", strQuelle, "TEMPFSVIS.fgd")
+        Ausfuehren(strQuelle, "RENBEDOR2.fgd", "INSERT INTO vgProduktgruppe (IDProduktgruppe, IDINTProduktgruppe, Bezeichnung) VALUES ('PG1', 1, 'Schiene'); INSERT INTO staLizenzen (IDLizenzen, Name, Ort, Lizenzkey, IDINTProduktgruppe) VALUES ('L1', 'Muster GmbH', 'Berlin', 'KEY-1', 1)")
+        Ausfuehren(strQuelle, "TEMPFSV2.fgd", "INSERT INTO vgProduktgruppe (IDProduktgruppe, IDINTProduktgruppe, Bezeichnung) VALUES ('PG2', 2, 'Strasse')")
+        Ausfuehren(strQuelle, "TEMPFSVIG.fgd", "INSERT INTO staArtikelInhalt (ID) VALUES ('A1')")
+
+        Using frmKopie As New frmFileCopy
+            frmKopie.strPfad = strPfad
+            frmKopie.strQuellPfad = strQuelle
+            frmKopie.ShowDialog()
+            Assert.Equal(12, frmKopie.proDateien.Value)
+        End Using
+
+        ' MakeDatenImportCD: TEMP rows added to their target files
+        Assert.Equal("PG1,PG2", Wert(strPfad, "RENBEDOR2.fgd", "SELECT group_concat(IDProduktgruppe) FROM (SELECT IDProduktgruppe FROM vgProduktgruppe ORDER BY 1)"))
+        Assert.Equal("A1", Wert(strPfad, "FSVIG.fgd", "SELECT group_concat(ID) FROM staArtikelInhalt"))
+        ' MakeDatenimportRENBEDOR02: the new file the update and the settings dialog read
+        Assert.Equal("PG1,PG2", Wert(strPfad, "RENBEDOR3.fgd", "SELECT group_concat(IDProduktgruppe) FROM (SELECT IDProduktgruppe FROM vgProduktgruppe ORDER BY 1)"))
+        Assert.Equal("L1", Wert(strPfad, "RENBEDOR3.fgd", "SELECT group_concat(IDLizenzen) FROM staLizenzen"))
+    End Sub
+
+End Class
+
+Friend Module F3Hilfe
+
+    Friend Function NeuerOrdner() As String
+        NeuerOrdner = Path.Combine(Path.GetTempPath(), "FenriZoTest" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(NeuerOrdner)
+    End Function
+
+    ' Empty database built from Datenbank/<NAME>.sql into FenriZo's obj/Datenbank (no resource of its own).
+    Friend Function Vorlage(ByVal strName As String) As String
+        Dim strOrdner As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until Directory.Exists(Path.Combine(strOrdner, "001_FenriZo"))
+            strOrdner = Path.GetDirectoryName(strOrdner.TrimEnd("/"c))
+        Loop
+        Vorlage = Path.Combine(strOrdner, "001_FenriZo", "src", "obj", "Datenbank", strName & ".fgd")
+    End Function
+
+    Friend Sub Ausfuehren(ByVal strPfad As String, ByVal strDatei As String, ByVal strSQL As String)
+        Using con As New SqliteConnection("Data Source=" & Path.Combine(strPfad, strDatei))
+            con.Open()
+            Using cmd As New SqliteCommand(strSQL, con)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    Friend Function Wert(ByVal strPfad As String, ByVal strDatei As String, ByVal strSQL As String) As Object
+        Using con As New SqliteConnection("Data Source=" & Path.Combine(strPfad, strDatei))
+            con.Open()
+            Using cmd As New SqliteCommand(strSQL, con)
+                Wert = cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+End Module

@@ -1,0 +1,70 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports Mono.Data.Sqlite
+
+' The licence lists of the settings dialog (F2) and of the web update (F7), opened as the program
+' opens them: the grids show the data folder's licences with the form's column layout.
+Public Class LizenzlistenTests
+
+    Private Shared Function DatenordnerMitLizenzen() As String
+        Dim strPfad As String = Path.Combine(Path.GetTempPath(), "LizenzlistenTests" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(strPfad)
+        MakeExtractDB("RENBEDOR3", strPfad, "RENBEDOR3.fgd")
+        File.WriteAllBytes(Path.Combine(strPfad, "RENBEDOR.fgd"), New Byte() {})
+        Using dbConn As New SqliteConnection("Data Source=" & Path.Combine(strPfad, "RENBEDOR3.fgd"))
+            dbConn.Open()
+            Using dbCom As SqliteCommand = dbConn.CreateCommand()
+                dbCom.CommandText = "INSERT INTO vgProduktgruppe (IDProduktgruppe, IDINTProduktgruppe, Bezeichnung) VALUES ('PG1', 1, 'Gruppe Eins');" &
+                    "INSERT INTO staLizenzen (IDLizenzen, Lizenznummer, Name, Ort, Lizenzkey, Registrierung, Freischaltung, FreischaltungAm, IDLizenzart, IDINTProduktgruppe)" &
+                    " VALUES ('L1', 'N1', 'Muster GmbH', 'Berlin', 'K1', 'R1', 'F1', '2024-01-02 00:00:00', '1', 1)"
+                dbCom.ExecuteNonQuery()
+            End Using
+        End Using
+        Return strPfad
+    End Function
+
+    Private Shared Function SichtbareSpalten(ByVal dgGrid As DataGridView) As String()
+        Return dgGrid.Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).Select(Function(c) c.HeaderText).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub Einstellungen_zeigen_die_Lizenzen_des_gespeicherten_Datenordners_ohne_Schluessel_und_Zusatzspalten()
+        Dim strAlterPfad As String = RegDatenlesen()
+        Dim strAlteZeit As String = RegDatenlesenUpdateTime()
+        Dim strMsg As String = ""
+        RegDatenschreiben(DatenordnerMitLizenzen(), "0630", strMsg)
+        Dim frmEinstellungen As New frmDBLokalEingabe
+        Try
+            frmEinstellungen.Show()
+            Application.DoEvents()
+
+            Dim dgGrid As DataGridView = frmEinstellungen.dgLizenzen
+            Assert.Equal(1, dgGrid.Rows.Count)
+            Assert.Equal(New String() {"Lizenznummer", "Name", "Ort", "Lizenzkey", "Registrierung", "Freischaltung"}, SichtbareSpalten(dgGrid))
+        Finally
+            frmEinstellungen.Dispose()
+            RegDatenschreiben(strAlterPfad, strAlteZeit, strMsg)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Webupdate_zeigt_Produktgruppe_Status_Meldungen_und_Lizenz()
+        strSYSDBPfad = DatenordnerMitLizenzen()
+        SetConnectionString(strSYSDBPfad)
+        Dim frmUpdate As New frmLokalWebUpdate
+        Try
+            frmUpdate.Show()
+            Application.DoEvents()
+
+            Dim dgGrid As DataGridView = CType(frmUpdate.Controls.Find("dgLizenzen", True)(0), DataGridView)
+            Assert.Equal(1, dgGrid.Rows.Count)
+            Assert.Equal(New String() {"Produktgruppe", "Status", "Meldungen", "Lizenz"}, SichtbareSpalten(dgGrid))
+            Assert.Equal("Gruppe Eins", dgGrid.Rows(0).Cells(9).Value)
+            Assert.Equal("K1", dgGrid.Rows(0).Cells(12).Value)
+        Finally
+            frmUpdate.Dispose()
+            strSYSDBPfad = ""
+        End Try
+    End Sub
+
+End Class
