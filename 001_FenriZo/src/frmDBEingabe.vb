@@ -51,6 +51,7 @@ Public Class frmDBEingabe
         txtFreischaltung.Text = drZeile("Freischaltung").ToString
         txtIDArt.Text = drZeile("IDLizenzart").ToString
         txtIDINTProduktgruppe.Text = drZeile("IDINTProduktgruppe").ToString
+        ' LizenzkeyZusatz is not among the caller's columns, so it is typed in for each check.
         txtLizenzkeyZusatz.Text = ""
         txtLizenzanzahl.Text = "Lizenz " & (intPosition + 1) & " von " & dtLizenz.DefaultView.Count
     End Sub

@@ -45,8 +45,9 @@ Module modUpdateServerClientAbgleich
         {"pubRENBEDORAktuellSchiene", "IDArtikel"}}
 
     ''' <summary>
-    ''' Compares the product group's content. The server sends the group's complete rows, so the
-    ''' dates of the request play no part here. With bolNurInhalt the local files are not hashed.
+    ''' Compares the product group's content. The server sends the group's complete rows as
+    ''' published up to datStichdatum, so the dates play no further part here. With bolNurInhalt
+    ''' the local files are not hashed.
     ''' </summary>
     Public Function MakeServerClientAbgleich(ByRef dsClientUp As DataSet, _
                                         ByRef dsServer As DataSet, _

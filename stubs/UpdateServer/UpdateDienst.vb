@@ -20,7 +20,7 @@ Public Class UpdateDienst
     Private Const strMeldungLizenz As String = "Die Lizenz wurde vom RENBEDOR Server nicht bestätigt. Bitte wenden Sie sich an die RENBEDOR Hotline."
 
     ' Inhaltstabellen einer Produktgruppe: Tabelle, Spalten wie beim Client, Quelle mit Alias t,
-    ' Bedingung (? = Produktgruppe) und die Spalte mit dem Änderungsdatum ("" = ohne Zeitraum)
+    ' Bedingung (? = Produktgruppe) und die Spalte mit dem Änderungsdatum ("" = ohne Stichdatum)
     Private Shared ReadOnly arrInhalt(,) As String = { _
         {"vgProduktgruppe", "IDProduktgruppe, IDINTProduktgruppe, Bezeichnung, Langtext, Sortierung, IDBaumArt, CD, Intern, SortierungArtikelgruppen, NurArtikelgruppen, Stichtag, nAktiv, Locked, Aenderung, AenderungVon", "vgProduktgruppe t", "", "Aenderung"}, _
         {"staLizenzenNews", "IDLizenzenNews, Bezeichnung, Inhalt, Bild, Von, Bis, Aenderung, AenderungVon", "staLizenzenNews t", "", "Aenderung"}, _
@@ -94,7 +94,8 @@ Public Class UpdateDienst
         Return aktDetail
     End Function
 
-    ' Inhaltstabellen der Produktgruppe, deren Änderungsdatum im Zeitraum liegt
+    ' Alle Inhaltstabellen der Produktgruppe, soweit ihr Änderungsdatum bis zum Stichdatum reicht
+    ' (fehlende Zeilen gelten beim Client als gelöscht)
     <WebMethod()> _
     Public Function UpdateServerDaten(ByVal strIDProduktgruppe As String, ByVal datStichdatum As Date, ByVal datLetztesStichdatum As Date, ByVal strName As String, ByVal strOrt As String, ByVal strMachineID As String, ByVal strLizenzkey As String, ByVal strRegistrierkey As String, ByVal strFreischaltkey As String) As UpdateWebDetail
         Dim aktDetail As New UpdateWebDetail
@@ -109,8 +110,7 @@ Public Class UpdateDienst
                 lstWerte.Add(strIDProduktgruppe)
             End If
             If arrInhalt(i, 4) <> "" Then
-                lstBedingung.Add("t." & arrInhalt(i, 4) & " BETWEEN ? AND ?")
-                lstWerte.Add(datLetztesStichdatum)
+                lstBedingung.Add("(t." & arrInhalt(i, 4) & " IS NULL OR t." & arrInhalt(i, 4) & " <= ?)")
                 lstWerte.Add(datStichdatum)
             End If
             Dim strSQL As String = "SELECT t." & arrInhalt(i, 1).Replace(", ", ", t.") & " FROM " & arrInhalt(i, 2)

@@ -22,14 +22,14 @@ Public Class LizenzLoeschenTests
         Dim strMsg As String = ""
         RegDatenschreiben(strPfad, "0630", strMsg)
         Dim frmEinstellungen As New frmDBLokalEingabe
-        ' Answers the delete question with Yes once its modal loop shows it.
+        ' Answers each message box once its modal loop shows it: the delete question with its default
+        ' button Yes, an error message (which would otherwise block the test) with OK.
         Dim tmrFrage As New Timer With {.Interval = 50}
         AddHandler tmrFrage.Tick,
             Sub()
                 Dim frmFrage As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f IsNot frmEinstellungen AndAlso f.Visible)
                 If frmFrage Is Nothing Then Exit Sub
-                tmrFrage.Stop()
-                frmFrage.Controls.OfType(Of Button)().First(Function(b) b.DialogResult = DialogResult.Yes).PerformClick()
+                frmFrage.AcceptButton.PerformClick()
             End Sub
         Try
             frmEinstellungen.Show()

@@ -1,25 +1,17 @@
 Imports System.IO
 Imports System.Windows.Forms
-Imports Mono.Data.Sqlite
 
 ' The licence lists of the settings dialog (F2) and of the web update (F7), opened as the program
 ' opens them: the grids show the data folder's licences with the form's column layout.
 Public Class LizenzlistenTests
 
     Private Shared Function DatenordnerMitLizenzen() As String
-        Dim strPfad As String = Path.Combine(Path.GetTempPath(), "LizenzlistenTests" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(strPfad)
+        Dim strPfad As String = NeuerOrdner()
         MakeExtractDB("RENBEDOR3", strPfad, "RENBEDOR3.fgd")
         File.WriteAllBytes(Path.Combine(strPfad, "RENBEDOR.fgd"), New Byte() {})
-        Using dbConn As New SqliteConnection("Data Source=" & Path.Combine(strPfad, "RENBEDOR3.fgd"))
-            dbConn.Open()
-            Using dbCom As SqliteCommand = dbConn.CreateCommand()
-                dbCom.CommandText = "INSERT INTO vgProduktgruppe (IDProduktgruppe, IDINTProduktgruppe, Bezeichnung) VALUES ('PG1', 1, 'Gruppe Eins');" &
-                    "INSERT INTO staLizenzen (IDLizenzen, Lizenznummer, Name, Ort, Lizenzkey, Registrierung, Freischaltung, FreischaltungAm, IDLizenzart, IDINTProduktgruppe)" &
-                    " VALUES ('L1', 'N1', 'Muster GmbH', 'Berlin', 'K1', 'R1', 'F1', '2024-01-02 00:00:00', '1', 1)"
-                dbCom.ExecuteNonQuery()
-            End Using
-        End Using
+        Ausfuehren(strPfad, "RENBEDOR3.fgd", "INSERT INTO vgProduktgruppe (IDProduktgruppe, IDINTProduktgruppe, Bezeichnung) VALUES ('PG1', 1, 'Gruppe Eins');" &
+            "INSERT INTO staLizenzen (IDLizenzen, Lizenznummer, Name, Ort, Lizenzkey, Registrierung, Freischaltung, FreischaltungAm, IDLizenzart, IDINTProduktgruppe)" &
+            " VALUES ('L1', 'N1', 'Muster GmbH', 'Berlin', 'K1', 'R1', 'F1', '2024-01-02 00:00:00', '1', 1)")
         Return strPfad
     End Function
 

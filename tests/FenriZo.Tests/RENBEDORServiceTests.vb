@@ -11,9 +11,9 @@ Public Class RENBEDORServiceTests
     End Sub
 
     <Fact>
-    Public Sub UpdateServerDaten_liefert_die_im_Zeitraum_geaenderten_Versionen_der_Produktgruppe_mit_Link_und_MD5()
+    Public Sub UpdateServerDaten_liefert_die_bis_zum_Stichdatum_veroeffentlichten_Versionen_der_Produktgruppe_mit_Link_und_MD5()
         aktServer.Ausfuehren("RENBEDOR3", "INSERT INTO staProduktgruppenstruktur (IDProduktgruppenStruktur, IDProduktgruppe) VALUES ('S1', 'PG1'), ('S2', 'PG2')")
-        aktServer.Ausfuehren("RENBEDOR3", "INSERT INTO staProduktVersionen (IDProduktVersion, IDProduktgruppenStruktur, Titel, DateiDatei, Aenderungsdatum) VALUES ('V1', 'S1', 'neu', 'v1.pdf', ?), ('V2', 'S1', 'alt', 'v2.pdf', ?), ('V3', 'S2', 'andere Gruppe', 'v3.pdf', ?)", Now.AddDays(-1), Now.AddYears(-3), Now.AddDays(-1))
+        aktServer.Ausfuehren("RENBEDOR3", "INSERT INTO staProduktVersionen (IDProduktVersion, IDProduktgruppenStruktur, Titel, DateiDatei, Aenderungsdatum) VALUES ('V1', 'S1', 'alt', 'v1.pdf', ?), ('V2', 'S1', 'nach dem Stichdatum', 'v2.pdf', ?), ('V3', 'S2', 'andere Gruppe', 'v3.pdf', ?)", Now.AddYears(-3), Now.AddDays(30), Now.AddDays(-1))
         File.WriteAllText(Path.Combine(aktServer.strDaten, "Dateien", "v1.pdf"), "abc")
 
         Dim aktDienst As New RENBEDORService
