@@ -80,6 +80,7 @@ Public Class Host
                 If File.Exists(strDatei) Then
                     Dim bytDatei() As Byte = File.ReadAllBytes(strDatei)
                     ctx.Response.ContentType = "application/octet-stream"
+                    ctx.Response.ContentLength64 = bytDatei.Length
                     ctx.Response.OutputStream.Write(bytDatei, 0, bytDatei.Length)
                 Else
                     ctx.Response.StatusCode = 404
