@@ -198,6 +198,7 @@ Public Class frmLokalWebUpdate
         Application.DoEvents()
         Me.Refresh()
         Dim dblSoftVersion As Double
+        GetProxydaten()
         Try
             aktRENBEDORService = New RENBEDORService
             ' A result of 0 or less means the service sets no version requirement.
@@ -349,6 +350,7 @@ Public Class frmLokalWebUpdate
                 pgbFile.Value = 0
                 pgbFile.Maximum = 0
                 UpdateWebStart(Me, bgwCopyThread, bolNeueDaten)
+                e.Cancel = bgwCopyThread.CancellationPending
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
                 bolCopyFehler = True

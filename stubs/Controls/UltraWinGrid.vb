@@ -391,10 +391,38 @@ Namespace Global.Infragistics.Win.UltraWinGrid
             End Get
             Set(ByVal value As Object)
                 bolLayoutOffen = True
-                MyBase.DataSource = value
+                objListe = TryCast(value, System.ComponentModel.IBindingList)
+                If objListe IsNot Nothing Then
+                    bsQuelle = New BindingSource()
+                    bsQuelle.DataSource = value
+                    MyBase.DataSource = bsQuelle
+                    bsQuelle.RaiseListChangedEvents = False
+                Else
+                    MyBase.DataSource = value
+                End If
                 LayoutMelden()
             End Set
         End Property
+
+        ' The web update's worker thread edits the bound table. Mono's DataGridView would rebuild its
+        ' rows on that thread while the UI thread paints them, so changes reach the grid through the
+        ' BindingSource on the grid's own thread only.
+        Private bsQuelle As BindingSource
+        Private WithEvents objListe As System.ComponentModel.IBindingList
+
+        Private Sub objListe_ListChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ListChangedEventArgs) Handles objListe.ListChanged
+            If InvokeRequired Then
+                BeginInvoke(New MethodInvoker(AddressOf ListeNeuZeigen))
+            Else
+                ListeNeuZeigen()
+            End If
+        End Sub
+
+        Private Sub ListeNeuZeigen()
+            bsQuelle.RaiseListChangedEvents = True
+            bsQuelle.ResetBindings(False)
+            bsQuelle.RaiseListChangedEvents = False
+        End Sub
 
         ''' <summary>The grid makes its columns when it is bound, which can come after DataSource is set.</summary>
         Private Sub LayoutMelden()

@@ -113,6 +113,26 @@ Public Class WebUpdateTests
         End Try
     End Sub
 
+    ' what the full update (a licence the server confirms) stores with the licences; True only
+    ' when the licence was found
+    <Fact>
+    Public Sub Lizenzdaten_des_Servers_werden_bei_der_Lizenz_gespeichert()
+        Datenordner("PGL1", 41)
+        Lokal("INSERT INTO staAppLizenzen (IDAppLizenzen, Name, Ort, Lizenzkey, Registrierung) VALUES ('A1', 'Muster GmbH', 'Berlin', 'K-A1', 'R-A1')")
+        Dim datUpdate As New Date(2026, 3, 4, 5, 6, 7)
+
+        Assert.True(WriteLizenzZusatzUpdate("K-PGL1", "R1", "ZUSATZ-1"))
+        Assert.True(WriteLizenzUpdate("Muster GmbH", "Berlin", "1", "K-PGL1", "R1", "F-NEU"))
+        Assert.True(SetDBLastUpdateDatum("LPGL1", datUpdate))
+        Assert.True(SetDBLastAppUpdateDatum("A1", datUpdate))
+        Assert.False(WriteLizenzZusatzUpdate("K-ANDERE", "R1", "ZUSATZ-2"))
+
+        Assert.Equal("ZUSATZ-1", Lokal("SELECT LizenzkeyZusatz FROM staLizenzen WHERE IDLizenzen = 'LPGL1'"))
+        Assert.Equal("F-NEU", Lokal("SELECT Freischaltung FROM staLizenzen WHERE IDLizenzen = 'LPGL1'"))
+        Assert.Equal(datUpdate, Lokal("SELECT LastUpdateDatum FROM staLizenzen WHERE IDLizenzen = 'LPGL1'"))
+        Assert.Equal(datUpdate, Lokal("SELECT LastUpdateDatum FROM staAppLizenzen WHERE IDAppLizenzen = 'A1'"))
+    End Sub
+
     <Fact>
     Public Sub MD5FileHash_gibt_die_Pruefsumme_der_Datei_als_Hex()
         Dim strDatei As String = Path.GetTempFileName()
