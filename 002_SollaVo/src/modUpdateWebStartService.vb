@@ -81,7 +81,7 @@ Module modUpdateWebStartService
     End Sub
 
     ''' <summary>
-    ''' Holt die Wörterbuchliste vom Server, gleicht sie mit FSVWB.fgd ab und schreibt die
+    ''' Prüft die Lizenz beim Server, holt die Wörterbuchliste, gleicht sie mit FSVWB.fgd ab und schreibt die
     ''' Änderungen. Fehler und Servermeldungen landen in strErr.
     ''' </summary>
     Private Sub GetWebdatenWB(ByRef strErr As String, ByVal strMachineID As String, ByVal strName As String, ByVal strOrt As String, ByVal strLizenzkey As String, ByVal strRegistrierkey As String, ByVal strFreischaltkey As String)
@@ -94,6 +94,14 @@ Module modUpdateWebStartService
         Try
             strErr = Now() & " Wörterbuch Serverabfrage wird gestartet" & vbCrLf & strErr
             objRenbedorService = New RENBEDORService
+
+            'Lizenz beim Server checken
+            Dim aktCheckLizenzDetail As CheckAppLizenzDetail = objRenbedorService.CheckAppLizenz(strName, strOrt, strMachineID, strLizenzkey, strRegistrierkey, strFreischaltkey)
+            If Not aktCheckLizenzDetail.strMeldung = "" Then
+                strErr = Now() & " Serverabfrage wurde mit der Meldung" & vbCrLf & vbCrLf & aktCheckLizenzDetail.strMeldung & vbCrLf & vbCrLf & "beendet!" & vbCrLf & strErr
+                Exit Sub
+            End If
+
             aktUpdateWebDetail = objRenbedorService.UpdateWBDaten("", Now(), Now(), strName, strOrt, strMachineID, strLizenzkey, strRegistrierkey, strFreischaltkey, True)
 
             If Not aktUpdateWebDetail.strMeldung = "" Then

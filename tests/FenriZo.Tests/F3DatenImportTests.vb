@@ -50,10 +50,13 @@ Friend Module F3Hilfe
         Vorlage = Path.Combine(strOrdner, "001_FenriZo", "src", "obj", "Datenbank", strName & ".fgd")
     End Function
 
-    Friend Sub Ausfuehren(ByVal strPfad As String, ByVal strDatei As String, ByVal strSQL As String)
+    Friend Sub Ausfuehren(ByVal strPfad As String, ByVal strDatei As String, ByVal strSQL As String, ByVal ParamArray arrWerte() As Object)
         Using con As New SqliteConnection("Data Source=" & Path.Combine(strPfad, strDatei))
             con.Open()
             Using cmd As New SqliteCommand(strSQL, con)
+                For Each objWert As Object In arrWerte
+                    cmd.Parameters.AddWithValue(Nothing, objWert)
+                Next
                 cmd.ExecuteNonQuery()
             End Using
         End Using

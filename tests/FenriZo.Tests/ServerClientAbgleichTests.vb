@@ -86,7 +86,7 @@ Public Class ServerClientAbgleichTests
         File.WriteAllText(Path.Combine(strSYSDBPfad, "v1.pdf"), "lokal beschädigt")
         File.WriteAllText(Path.Combine(strSYSDBPfad, "v2.pdf"), "Inhalt V2")
         Ausfuehren(strSYSDBPfad, "RENBEDOR3.fgd", "INSERT INTO staProduktgruppenstruktur (IDProduktgruppenStruktur, IDProduktgruppe) VALUES ('S1', 'PG1');" &
-            "INSERT INTO staProduktVersionen (IDProduktVersion, IDProduktgruppenStruktur, Titel, DateiLink, DateiDatei, md5FGD) VALUES ('V1', 'S1', 'Version 1', '" & arrV1(0) & "', 'v1.pdf', '" & arrV1(1) & "'), ('V2', 'S1', 'Version 2', '" & arrV2(0) & "', 'v2.pdf', '" & arrV2(1) & "')")
+            "INSERT INTO staProduktVersionen (IDProduktVersion, IDProduktgruppenStruktur, Titel, DateiLink, DateiDatei, md5FGD) VALUES ('V1', 'S1', 'Version 1', ?, 'v1.pdf', ?), ('V2', 'S1', 'Version 2', ?, 'v2.pdf', ?)", arrV1(0), arrV1(1), arrV2(0), arrV2(1))
         Dim dsServer As New DataSet
         ServerTabelle(dsServer, "staProduktVersionen", "IDProduktVersion, IDProduktgruppenStruktur, Titel, DateiLink, DateiDatei, md5FGD", {"V1", "S1", "Version 1", arrV1(0), "v1.pdf", arrV1(1)}, {"V2", "S1", "Version 2 neu", arrV2(0), "v2.pdf", arrV2(1)})
         Dim dsUpdate As New DataSet
