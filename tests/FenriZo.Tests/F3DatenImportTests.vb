@@ -36,6 +36,17 @@ End Class
 
 Friend Module F3Hilfe
 
+    ' Data folder with one product group and its licence L1, as the settings dialog and the update read it.
+    Friend Function DatenordnerMitLizenzen() As String
+        Dim strPfad As String = NeuerOrdner()
+        MakeExtractDB("RENBEDOR3", strPfad, "RENBEDOR3.fgd")
+        File.WriteAllBytes(Path.Combine(strPfad, "RENBEDOR.fgd"), New Byte() {})
+        Ausfuehren(strPfad, "RENBEDOR3.fgd", "INSERT INTO vgProduktgruppe (IDProduktgruppe, IDINTProduktgruppe, Bezeichnung) VALUES ('PG1', 1, 'Gruppe Eins');" &
+            "INSERT INTO staLizenzen (IDLizenzen, Lizenznummer, Name, Ort, Lizenzkey, Registrierung, Freischaltung, FreischaltungAm, IDLizenzart, IDINTProduktgruppe)" &
+            " VALUES ('L1', 'N1', 'Muster GmbH', 'Berlin', 'K1', 'R1', 'F1', '2024-01-02 00:00:00', '1', 1)")
+        Return strPfad
+    End Function
+
     Friend Function NeuerOrdner() As String
         NeuerOrdner = Path.Combine(Path.GetTempPath(), "FenriZoTest" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(NeuerOrdner)
@@ -62,10 +73,13 @@ Friend Module F3Hilfe
         End Using
     End Sub
 
-    Friend Function Wert(ByVal strPfad As String, ByVal strDatei As String, ByVal strSQL As String) As Object
+    Friend Function Wert(ByVal strPfad As String, ByVal strDatei As String, ByVal strSQL As String, ByVal ParamArray arrWerte() As Object) As Object
         Using con As New SqliteConnection("Data Source=" & Path.Combine(strPfad, strDatei))
             con.Open()
             Using cmd As New SqliteCommand(strSQL, con)
+                For Each objWert As Object In arrWerte
+                    cmd.Parameters.AddWithValue(Nothing, objWert)
+                Next
                 Wert = cmd.ExecuteScalar()
             End Using
         End Using

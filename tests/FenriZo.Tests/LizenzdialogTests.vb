@@ -6,16 +6,6 @@ Imports Mono.Data.Sqlite
 ' database, navigation stays within the rows, and the licence modules refuse a key.
 Public Class LizenzdialogTests
 
-    Private Shared Function Datenordner() As String
-        Dim strPfad As String = Path.Combine(Path.GetTempPath(), "LizenzdialogTests" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(strPfad)
-        MakeExtractDB("RENBEDOR3", strPfad, "RENBEDOR3.fgd")
-        File.WriteAllBytes(Path.Combine(strPfad, "RENBEDOR.fgd"), New Byte() {})
-        Abfrage(strPfad, "INSERT INTO staLizenzen (IDLizenzen, Lizenznummer, Name, Ort, Lizenzkey, Registrierung, Freischaltung, FreischaltungAm, IDLizenzart, IDINTProduktgruppe)" &
-            " VALUES ('L1', 'N1', 'Muster GmbH', 'Berlin', 'K1', 'R1', 'F1', '2024-01-02 00:00:00', '1', 1)")
-        Return strPfad
-    End Function
-
     Private Shared Function Abfrage(ByVal strPfad As String, ByVal strSQL As String) As DataTable
         Dim dtErgebnis As New DataTable
         Using dbConn As New SqliteConnection("Data Source=" & Path.Combine(strPfad, "RENBEDOR3.fgd"))
@@ -55,7 +45,7 @@ Public Class LizenzdialogTests
         Dim strAlterPfad As String = RegDatenlesen()
         Dim strAlteZeit As String = RegDatenlesenUpdateTime()
         Dim strMsg As String = ""
-        Dim strPfad As String = Datenordner()
+        Dim strPfad As String = DatenordnerMitLizenzen()
         RegDatenschreiben(strPfad, "0630", strMsg)
         Dim frmEinstellungen As New frmDBLokalEingabe With {.aktGeaendert = New clsGeaendert("", "", "", "")}
         Try

@@ -1,19 +1,8 @@
-Imports System.IO
 Imports System.Windows.Forms
 
 ' The licence lists of the settings dialog (F2) and of the web update (F7), opened as the program
 ' opens them: the grids show the data folder's licences with the form's column layout.
 Public Class LizenzlistenTests
-
-    Private Shared Function DatenordnerMitLizenzen() As String
-        Dim strPfad As String = NeuerOrdner()
-        MakeExtractDB("RENBEDOR3", strPfad, "RENBEDOR3.fgd")
-        File.WriteAllBytes(Path.Combine(strPfad, "RENBEDOR.fgd"), New Byte() {})
-        Ausfuehren(strPfad, "RENBEDOR3.fgd", "INSERT INTO vgProduktgruppe (IDProduktgruppe, IDINTProduktgruppe, Bezeichnung) VALUES ('PG1', 1, 'Gruppe Eins');" &
-            "INSERT INTO staLizenzen (IDLizenzen, Lizenznummer, Name, Ort, Lizenzkey, Registrierung, Freischaltung, FreischaltungAm, IDLizenzart, IDINTProduktgruppe)" &
-            " VALUES ('L1', 'N1', 'Muster GmbH', 'Berlin', 'K1', 'R1', 'F1', '2024-01-02 00:00:00', '1', 1)")
-        Return strPfad
-    End Function
 
     Private Shared Function SichtbareSpalten(ByVal dgGrid As DataGridView) As String()
         Return dgGrid.Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).Select(Function(c) c.HeaderText).ToArray()

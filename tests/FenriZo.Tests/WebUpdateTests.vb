@@ -1,6 +1,5 @@
 Imports System.ComponentModel
 Imports System.IO
-Imports Mono.Data.Sqlite
 
 ' The web update (F7) against the update-server stand-in: UpdateWebStart as the dialog's worker
 ' runs it, the product groups the dialog fetches first, and the file hash of the local check.
@@ -17,8 +16,7 @@ Public Class WebUpdateTests
     ' connected as the program does
     Private Function Datenordner(ByVal strIDProduktgruppe As String, ByVal intIDINT As Integer) As String
         aktServer.Ausfuehren("RENBEDOR3", "INSERT OR REPLACE INTO vgProduktgruppe (IDProduktgruppe, IDINTProduktgruppe, Bezeichnung, Aenderung) VALUES (?, ?, 'Gruppe ' || ?, ?)", strIDProduktgruppe, intIDINT, strIDProduktgruppe, Today.AddDays(-1))
-        strSYSDBPfad = Path.Combine(Path.GetTempPath(), "WebUpdateTests" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(strSYSDBPfad)
+        strSYSDBPfad = NeuerOrdner()
         MakeExtractDB("RENBEDOR3", strSYSDBPfad, "RENBEDOR3.fgd")
         SetConnectionString(strSYSDBPfad)
         Lokal("INSERT INTO vgProduktgruppe (IDProduktgruppe, IDINTProduktgruppe, Bezeichnung, Aenderung) SELECT ?, ?, 'Gruppe ' || ?, ?", strIDProduktgruppe, intIDINT, strIDProduktgruppe, Today.AddDays(-1))
@@ -27,15 +25,7 @@ Public Class WebUpdateTests
     End Function
 
     Private Shared Function Lokal(ByVal strSQL As String, ByVal ParamArray arrWerte() As Object) As Object
-        Using dbConn As New SqliteConnection("Data Source=" & Path.Combine(strSYSDBPfad, "RENBEDOR3.fgd"))
-            dbConn.Open()
-            Using dbCom As New SqliteCommand(strSQL, dbConn)
-                For Each objWert As Object In arrWerte
-                    dbCom.Parameters.AddWithValue(Nothing, objWert)
-                Next
-                Return dbCom.ExecuteScalar()
-            End Using
-        End Using
+        Return Wert(strSYSDBPfad, "RENBEDOR3.fgd", strSQL, arrWerte)
     End Function
 
     ' runs UpdateWebStart as frmLokalWebUpdate's worker does and returns the dialog's log
