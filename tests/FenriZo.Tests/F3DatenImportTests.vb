@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Windows.Forms
 Imports Mono.Data.Sqlite
 
 ' F3: the import of a source folder into a new data folder, as frmFileCopy runs it.
@@ -45,6 +46,33 @@ Friend Module F3Hilfe
             "INSERT INTO staLizenzen (IDLizenzen, Lizenznummer, Name, Ort, Lizenzkey, Registrierung, Freischaltung, FreischaltungAm, IDLizenzart, IDINTProduktgruppe)" &
             " VALUES ('L1', 'N1', 'Muster GmbH', 'Berlin', 'K1', 'R1', 'F1', '2024-01-02 00:00:00', '1', 1)")
         Return strPfad
+    End Function
+
+    ' Runs aktAktion on the first visible form of type T once a modal loop shows it; the form is
+    ' closed afterwards in any case. The returned function stops the watch and hands back an
+    ' exception of aktAktion.
+    Friend Function BeimDialog(Of T As Form)(ByVal aktAktion As Action(Of T)) As Func(Of Exception)
+        Dim exFehler As Exception = Nothing
+        Dim tmrDialog As New Timer With {.Interval = 50}
+        AddHandler tmrDialog.Tick,
+            Sub()
+                Dim frmDialog As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+                If frmDialog Is Nothing Then Exit Sub
+                tmrDialog.Stop()
+                Try
+                    aktAktion(frmDialog)
+                Catch ex As Exception
+                    exFehler = ex
+                Finally
+                    If frmDialog.Visible Then frmDialog.Close()
+                    tmrDialog.Dispose()
+                End Try
+            End Sub
+        tmrDialog.Start()
+        Return Function()
+                   tmrDialog.Dispose()
+                   Return exFehler
+               End Function
     End Function
 
     Friend Function NeuerOrdner() As String

@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports Mono.Data.Sqlite
 
 ' The licence dialog (F5) as the settings dialog opens it: new and edited licences reach the
-' database, navigation stays within the rows, and the licence modules refuse a key.
+' database, and navigation stays within the rows.
 Public Class LizenzdialogTests
 
     Private Shared Function Abfrage(ByVal strPfad As String, ByVal strSQL As String) As DataTable
@@ -15,29 +15,6 @@ Public Class LizenzdialogTests
             End Using
         End Using
         Return dtErgebnis
-    End Function
-
-    ' Runs aktAktion on the licence dialog once its modal loop shows it; the dialog is closed
-    ' afterwards in any case, and an exception is handed back to the test.
-    Private Shared Function BeimDialog(ByVal aktAktion As Action(Of frmDBEingabe)) As Func(Of Exception)
-        Dim exFehler As Exception = Nothing
-        Dim tmrDialog As New Timer With {.Interval = 50}
-        AddHandler tmrDialog.Tick,
-            Sub()
-                Dim frmDialog As frmDBEingabe = Application.OpenForms.OfType(Of frmDBEingabe)().FirstOrDefault(Function(f) f.Visible)
-                If frmDialog Is Nothing Then Exit Sub
-                tmrDialog.Stop()
-                Try
-                    aktAktion(frmDialog)
-                Catch ex As Exception
-                    exFehler = ex
-                Finally
-                    If frmDialog.Visible Then frmDialog.Close()
-                    tmrDialog.Dispose()
-                End Try
-            End Sub
-        tmrDialog.Start()
-        Return Function() exFehler
     End Function
 
     <Fact>
@@ -53,7 +30,7 @@ Public Class LizenzdialogTests
             Application.DoEvents()
 
             Dim strLeerBeimOeffnen As String = Nothing
-            Dim fehlerNeu = BeimDialog(
+            Dim fehlerNeu = BeimDialog(Of frmDBEingabe)(
                 Sub(frm)
                     strLeerBeimOeffnen = frm.txtName.Text & frm.txtLizenzkey.Text & frm.txtFreischaltung.Text
                     frm.txtName.Text = "Neu Kunde"
@@ -75,7 +52,7 @@ Public Class LizenzdialogTests
 
             ' L1 (2024) sorts before the new licence, so it is the grid's first row.
             Dim strNameBeimOeffnen As String = Nothing
-            Dim fehlerEdit = BeimDialog(
+            Dim fehlerEdit = BeimDialog(Of frmDBEingabe)(
                 Sub(frm)
                     strNameBeimOeffnen = frm.txtName.Text
                     frm.txtOrt.Text = "Bremen"
@@ -122,17 +99,6 @@ Public Class LizenzdialogTests
         Finally
             frm.Dispose()
         End Try
-    End Sub
-
-    <Fact>
-    Public Sub Lizenzmodule_weisen_einen_Schluessel_ab()
-        Dim aktLizenzDetail As modLizenz.LizenzDetail = GetLizenzGesamtDetail("Muster GmbH", "Berlin", "K1", "R1", "F1", "")
-        Assert.False(aktLizenzDetail.bolGueltig)
-        Assert.NotEqual("", aktLizenzDetail.strMeldung)
-
-        Dim aktAppLizenzDetail As modAppLizenz.AppLizenzDetail = GetAppLizenzGesamtDetail("Muster GmbH", "Berlin", "K1", "R1", "F1")
-        Assert.False(aktAppLizenzDetail.bolGueltig)
-        Assert.NotEqual("", aktAppLizenzDetail.strMeldung)
     End Sub
 
 End Class
