@@ -2,7 +2,6 @@ Imports System.Configuration
 Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
-Imports Mono.Data.Sqlite
 
 ' Starts the update-server stand-in (stubs/UpdateServer) for a test run on a free local port,
 ' with an empty data folder that the tests fill, and points the program's URL setting at it.
@@ -23,11 +22,7 @@ Public Class UpdateServerFixture
         Dim intPort As Integer = CType(lsnFrei.LocalEndpoint, IPEndPoint).Port
         lsnFrei.Stop()
 
-        Dim strOrdner As String = AppDomain.CurrentDomain.BaseDirectory
-        Do Until File.Exists(Path.Combine(strOrdner, "stubs", "UpdateServer", "bin", "UpdateServer.exe"))
-            strOrdner = Path.GetDirectoryName(strOrdner.TrimEnd(Path.DirectorySeparatorChar))
-        Loop
-        Dim psiServer As New ProcessStartInfo("mono", """" & Path.Combine(strOrdner, "stubs", "UpdateServer", "bin", "UpdateServer.exe") & """ " & intPort & " """ & strDaten & """")
+        Dim psiServer As New ProcessStartInfo("mono", """" & Path.Combine(Projektordner(), "stubs", "UpdateServer", "bin", "UpdateServer.exe") & """ " & intPort & " """ & strDaten & """")
         psiServer.UseShellExecute = False
         psiServer.RedirectStandardOutput = True
         prcServer = Process.Start(psiServer)
@@ -45,15 +40,7 @@ Public Class UpdateServerFixture
 
     ' führt strSQL auf <Daten>/<strDB>.fgd aus (RENBEDOR3, FSVWB oder UpdateServer)
     Public Sub Ausfuehren(ByVal strDB As String, ByVal strSQL As String, ByVal ParamArray arrWerte() As Object)
-        Using myConn As New SqliteConnection("Data Source=" & Path.Combine(strDaten, strDB & ".fgd"))
-            myConn.Open()
-            Using myCmd As New SqliteCommand(strSQL, myConn)
-                For Each objWert As Object In arrWerte
-                    myCmd.Parameters.AddWithValue(Nothing, objWert)
-                Next
-                myCmd.ExecuteNonQuery()
-            End Using
-        End Using
+        TestHilfe.Ausfuehren(strDaten, strDB & ".fgd", strSQL, arrWerte)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

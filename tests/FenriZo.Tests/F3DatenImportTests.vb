@@ -1,6 +1,5 @@
 Imports System.IO
 Imports System.Windows.Forms
-Imports Mono.Data.Sqlite
 
 ' F3: the import of a source folder into a new data folder, as frmFileCopy runs it.
 Public Class F3DatenImportTests
@@ -73,44 +72,6 @@ Friend Module F3Hilfe
                    tmrDialog.Dispose()
                    Return exFehler
                End Function
-    End Function
-
-    Friend Function NeuerOrdner() As String
-        NeuerOrdner = Path.Combine(Path.GetTempPath(), "FenriZoTest" & Guid.NewGuid.ToString("N"))
-        Directory.CreateDirectory(NeuerOrdner)
-    End Function
-
-    ' Empty database built from Datenbank/<NAME>.sql into FenriZo's obj/Datenbank (no resource of its own).
-    Friend Function Vorlage(ByVal strName As String) As String
-        Dim strOrdner As String = AppDomain.CurrentDomain.BaseDirectory
-        Do Until Directory.Exists(Path.Combine(strOrdner, "001_FenriZo"))
-            strOrdner = Path.GetDirectoryName(strOrdner.TrimEnd("/"c))
-        Loop
-        Vorlage = Path.Combine(strOrdner, "001_FenriZo", "src", "obj", "Datenbank", strName & ".fgd")
-    End Function
-
-    Friend Sub Ausfuehren(ByVal strPfad As String, ByVal strDatei As String, ByVal strSQL As String, ByVal ParamArray arrWerte() As Object)
-        Using con As New SqliteConnection("Data Source=" & Path.Combine(strPfad, strDatei))
-            con.Open()
-            Using cmd As New SqliteCommand(strSQL, con)
-                For Each objWert As Object In arrWerte
-                    cmd.Parameters.AddWithValue(Nothing, objWert)
-                Next
-                cmd.ExecuteNonQuery()
-            End Using
-        End Using
-    End Sub
-
-    Friend Function Wert(ByVal strPfad As String, ByVal strDatei As String, ByVal strSQL As String, ByVal ParamArray arrWerte() As Object) As Object
-        Using con As New SqliteConnection("Data Source=" & Path.Combine(strPfad, strDatei))
-            con.Open()
-            Using cmd As New SqliteCommand(strSQL, con)
-                For Each objWert As Object In arrWerte
-                    cmd.Parameters.AddWithValue(Nothing, objWert)
-                Next
-                Wert = cmd.ExecuteScalar()
-            End Using
-        End Using
     End Function
 
 End Module

@@ -19,21 +19,11 @@ Public Class DienstUpdateTests
 
     <Fact>
     Public Sub UpdateWebStart_meldet_die_abgelehnte_Einzelbezugs_Lizenz()
-        Dim strPfad As String = IO.Path.Combine(IO.Path.GetTempPath(), "Dienst" & Guid.NewGuid().ToString("N"))
-        IO.Directory.CreateDirectory(strPfad)
+        Dim strPfad As String = NeuerOrdner()
         Try
             ' die leere Vorlage, die der Build aus Datenbank/RENBEDOR3.sql macht
-            Dim dir As New IO.DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-            Do Until IO.File.Exists(IO.Path.Combine(dir.FullName, "002_SollaVo", "src", "obj", "Datenbank", "RENBEDOR3.fgd"))
-                dir = dir.Parent
-            Loop
-            IO.File.Copy(IO.Path.Combine(dir.FullName, "002_SollaVo", "src", "obj", "Datenbank", "RENBEDOR3.fgd"), IO.Path.Combine(strPfad, "RENBEDOR3.fgd"))
-            Using con As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & IO.Path.Combine(strPfad, "RENBEDOR3.fgd"))
-                con.Open()
-                Using cmd As New Mono.Data.Sqlite.SqliteCommand("INSERT INTO staAppLizenzen (IDAppLizenzen, AppLizenznummer, Name, Ort, Lizenzkey, IDLizenzart) VALUES ('A1', '1', 'Muster', 'Berlin', '11111-22222-33333-44444-55555-66666', '3')", con)
-                    cmd.ExecuteNonQuery()
-                End Using
-            End Using
+            IO.File.Copy(Vorlage("RENBEDOR3"), IO.Path.Combine(strPfad, "RENBEDOR3.fgd"))
+            Ausfuehren(strPfad, "RENBEDOR3.fgd", "INSERT INTO staAppLizenzen (IDAppLizenzen, AppLizenznummer, Name, Ort, Lizenzkey, IDLizenzart) VALUES ('A1', '1', 'Muster', 'Berlin', '11111-22222-33333-44444-55555-66666', '3')")
             strSYSDBPfad = strPfad
             SetConnectionString(strPfad)
 

@@ -1,18 +1,16 @@
-Imports Mono.Data.Sqlite
 Imports System.Linq
 Imports SollaVo
 
 ''' <summary>
 ''' SollaVo's dictionary compare (MakeWBServerClientAbgleich) on SQLite files made from the
-''' templates and the schema in Datenbank/.
+''' templates of the build.
 ''' </summary>
 Public Class WoerterbuchAbgleichTests
     Implements IDisposable
 
-    Private ReadOnly strPfad As String = IO.Path.Combine(IO.Path.GetTempPath(), "WBAbgleich" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly strPfad As String = NeuerOrdner()
 
     Public Sub New()
-        IO.Directory.CreateDirectory(strPfad)
         strSYSDBPfad = strPfad
         SetConnectionString(strPfad)
     End Sub
@@ -21,31 +19,10 @@ Public Class WoerterbuchAbgleichTests
         IO.Directory.Delete(strPfad, True)
     End Sub
 
-    ''' <summary>Creates strDatei in the data folder from Datenbank/strSchema.sql.</summary>
-    Private Sub MakeDB(ByVal strSchema As String, ByVal strDatei As String)
-        Dim dir As New IO.DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-        Do Until IO.File.Exists(IO.Path.Combine(dir.FullName, "Datenbank", strSchema & ".sql"))
-            dir = dir.Parent
-        Loop
-        SqlAusfuehren(strDatei, IO.File.ReadAllText(IO.Path.Combine(dir.FullName, "Datenbank", strSchema & ".sql")))
-    End Sub
-
-    Private Sub SqlAusfuehren(ByVal strDatei As String, ByVal strSQL As String, ParamArray werte() As Object)
-        Using con As New SqliteConnection("Data Source=" & IO.Path.Combine(strPfad, strDatei))
-            con.Open()
-            Using cmd As New SqliteCommand(strSQL, con)
-                For Each wert In werte
-                    cmd.Parameters.Add(New SqliteParameter With {.Value = wert})
-                Next
-                cmd.ExecuteNonQuery()
-            End Using
-        End Using
-    End Sub
-
     Private Sub KopfClient(ByVal strID As String, ByVal strBez As String, ByVal datAenderung As Date, ByVal intBegriffe As Integer, ByVal bolAktiv As Object)
-        SqlAusfuehren("FSVWB.fgd", "INSERT INTO staWoerterbuchProduktion (IDWoerterbuchProduktion, Bezeichnung, Stichdatum, Aenderungsdatum, CountBegriffe, CountLink, nAktiv) VALUES (?, ?, ?, ?, ?, 0, ?)",
-                      strID, strBez, New Date(2024, 1, 1), datAenderung, intBegriffe, bolAktiv)
-        SqlAusfuehren("RENBEDOR3.fgd", "INSERT INTO staAppArtikel (IDArtikel, IDWoerterbuchProduktion) VALUES (?, ?)", "A" & strID, strID.ToLower())
+        Ausfuehren(strPfad, "FSVWB.fgd", "INSERT INTO staWoerterbuchProduktion (IDWoerterbuchProduktion, Bezeichnung, Stichdatum, Aenderungsdatum, CountBegriffe, CountLink, nAktiv) VALUES (?, ?, ?, ?, ?, 0, ?)",
+                   strID, strBez, New Date(2024, 1, 1), datAenderung, intBegriffe, bolAktiv)
+        Ausfuehren(strPfad, "RENBEDOR3.fgd", "INSERT INTO staAppArtikel (IDArtikel, IDWoerterbuchProduktion) VALUES (?, ?)", "A" & strID, strID.ToLower())
     End Sub
 
     Private Sub KopfServer(ByVal dt As DataTable, ByVal strID As String, ByVal strBez As String, ByVal datAenderung As Date, ByVal intBegriffe As Integer)
@@ -55,7 +32,7 @@ Public Class WoerterbuchAbgleichTests
     <Fact>
     Public Sub Abgleich_markiert_Aenderung_Neu_Loeschung_und_Zaehlerdifferenz()
         MakeExtractDB("FSVWB", strPfad, "FSVWB.fgd")
-        MakeDB("RENBEDOR3", "RENBEDOR3.fgd")
+        IO.File.Copy(Vorlage("RENBEDOR3"), IO.Path.Combine(strPfad, "RENBEDOR3.fgd"))
         Dim datAlt As New Date(2024, 1, 1)
         ' The app articles refer to the headers in lower case: Jet matches text without regard to case.
         KopfClient("WB1", "Alt", datAlt, 0, False)
@@ -63,8 +40,8 @@ Public Class WoerterbuchAbgleichTests
         KopfClient("WB3", "Fehlt am Server", datAlt, 0, False)
         KopfClient("WB5", "Zwei Begriffe", datAlt, 2, False)
         KopfClient("WB6", "Unverändert", datAlt, 1, DBNull.Value)
-        SqlAusfuehren("FSVWB.fgd", "INSERT INTO staWoerterbuchProduktionInhalt (IDWoerterbuchProduktionInhalt, IDWoerterbuchProduktion) VALUES ('I5', 'WB5')")
-        SqlAusfuehren("FSVWB.fgd", "INSERT INTO staWoerterbuchProduktionInhalt (IDWoerterbuchProduktionInhalt, IDWoerterbuchProduktion) VALUES ('I6', 'WB6')")
+        Ausfuehren(strPfad, "FSVWB.fgd", "INSERT INTO staWoerterbuchProduktionInhalt (IDWoerterbuchProduktionInhalt, IDWoerterbuchProduktion) VALUES ('I5', 'WB5')")
+        Ausfuehren(strPfad, "FSVWB.fgd", "INSERT INTO staWoerterbuchProduktionInhalt (IDWoerterbuchProduktionInhalt, IDWoerterbuchProduktion) VALUES ('I6', 'WB6')")
 
         Dim dsServer As New DataSet
         Dim dt As DataTable = dsServer.Tables.Add("staWoerterbuchProduktion")

@@ -1,4 +1,3 @@
-Imports Mono.Data.Sqlite
 Imports SollaVo
 
 ''' <summary>
@@ -14,38 +13,16 @@ Public Class WoerterbuchSchreibenTests
         fixServer = fixture
     End Sub
 
-    Private Shared Function Abfrage(ByVal strDatei As String, ByVal strSQL As String) As String
-        Dim lstWerte As New List(Of String)
-        Using con As New SqliteConnection("Data Source=" & strDatei)
-            con.Open()
-            Using cmd As New SqliteCommand(strSQL, con)
-                Using rdr As SqliteDataReader = cmd.ExecuteReader()
-                    While rdr.Read()
-                        lstWerte.Add(CStr(rdr(0)))
-                    End While
-                End Using
-            End Using
-        End Using
-        Return String.Join(",", lstWerte)
-    End Function
-
     <Fact>
     Public Sub Neue_geaenderte_und_geloeschte_Ausgabe_werden_geschrieben()
-        Dim strPfad As String = IO.Path.Combine(IO.Path.GetTempPath(), "WBSchreiben" & Guid.NewGuid().ToString("N"))
-        IO.Directory.CreateDirectory(strPfad)
+        Dim strPfad As String = NeuerOrdner()
         Try
             strSYSDBPfad = strPfad
             SetConnectionString(strPfad)
             MakeExtractDB("FSVWB", strPfad, "FSVWB.fgd")
-            Dim strFSVWB As String = IO.Path.Combine(strPfad, "FSVWB.fgd")
-            Using con As New SqliteConnection("Data Source=" & strFSVWB)
-                con.Open()
-                Using cmd As New SqliteCommand("INSERT INTO staWoerterbuchProduktion (IDWoerterbuchProduktion, Bezeichnung, CountBegriffe, CountLink) VALUES ('SWB1', 'Alt', 1, 0), ('SWB3', 'Weg', 1, 1);" &
-                                               "INSERT INTO staWoerterbuchProduktionInhalt (IDWoerterbuchProduktionInhalt, IDWoerterbuchProduktion) VALUES ('SI1alt', 'SWB1'), ('SI3', 'SWB3');" &
-                                               "INSERT INTO staWoerterbuchProduktionLinks (IDWoerterbuchProduktionLinks, IDWoerterbuchProduktion) VALUES ('SL3', 'SWB3')", con)
-                    cmd.ExecuteNonQuery()
-                End Using
-            End Using
+            Ausfuehren(strPfad, "FSVWB.fgd", "INSERT INTO staWoerterbuchProduktion (IDWoerterbuchProduktion, Bezeichnung, CountBegriffe, CountLink) VALUES ('SWB1', 'Alt', 1, 0), ('SWB3', 'Weg', 1, 1);" &
+                       "INSERT INTO staWoerterbuchProduktionInhalt (IDWoerterbuchProduktionInhalt, IDWoerterbuchProduktion) VALUES ('SI1alt', 'SWB1'), ('SI3', 'SWB3');" &
+                       "INSERT INTO staWoerterbuchProduktionLinks (IDWoerterbuchProduktionLinks, IDWoerterbuchProduktion) VALUES ('SL3', 'SWB3')")
             fixServer.Ausfuehren("FSVWB", "INSERT INTO staWoerterbuchProduktionInhalt (IDWoerterbuchProduktionInhalt, IDWoerterbuchProduktion, Begriff) VALUES ('SI1neu', 'SWB1', 'Neu'), ('SI2', 'SWB2', 'Zwei')")
             fixServer.Ausfuehren("FSVWB", "INSERT INTO staWoerterbuchProduktionLinks (IDWoerterbuchProduktionLinks, IDWoerterbuchProduktion) VALUES ('SL2', 'SWB2')")
 
@@ -71,9 +48,9 @@ Public Class WoerterbuchSchreibenTests
             WriteUpdateWBServerClient(dsUp, strMeldung, New RENBEDORService, "1", "INFO", "INFO", "AAAAA-BBBBB-CCCCC-DDDDD-EEEEE-FFFFF", "FFFFF-AAAAA-BBBBB-CCCCC-DDDDD-EEEEE", "EEEEE-FFFFF-AAAAA-BBBBB-CCCCC-DDDDD")
 
             Assert.DoesNotContain("Fehler", strMeldung)
-            Assert.Equal("SWB1:Geändert,SWB2:Neu", Abfrage(strFSVWB, "SELECT IDWoerterbuchProduktion || ':' || Bezeichnung FROM staWoerterbuchProduktion ORDER BY 1"))
-            Assert.Equal("SI1neu,SI2", Abfrage(strFSVWB, "SELECT IDWoerterbuchProduktionInhalt FROM staWoerterbuchProduktionInhalt ORDER BY 1"))
-            Assert.Equal("SL2", Abfrage(strFSVWB, "SELECT IDWoerterbuchProduktionLinks FROM staWoerterbuchProduktionLinks ORDER BY 1"))
+            Assert.Equal("SWB1:Geändert,SWB2:Neu", Wert(strPfad, "FSVWB.fgd", "SELECT group_concat(x) FROM (SELECT IDWoerterbuchProduktion || ':' || Bezeichnung AS x FROM staWoerterbuchProduktion ORDER BY 1)"))
+            Assert.Equal("SI1neu,SI2", Wert(strPfad, "FSVWB.fgd", "SELECT group_concat(IDWoerterbuchProduktionInhalt) FROM (SELECT IDWoerterbuchProduktionInhalt FROM staWoerterbuchProduktionInhalt ORDER BY 1)"))
+            Assert.Equal("SL2", Wert(strPfad, "FSVWB.fgd", "SELECT group_concat(IDWoerterbuchProduktionLinks) FROM (SELECT IDWoerterbuchProduktionLinks FROM staWoerterbuchProduktionLinks ORDER BY 1)"))
         Finally
             IO.Directory.Delete(strPfad, True)
         End Try
