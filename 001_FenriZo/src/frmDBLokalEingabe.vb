@@ -81,7 +81,8 @@ Public Class frmDBLokalEingabe
             strSQL = strSQL & " FROM staLizenzen"
             dbcom = New System.Data.OleDb.OleDbCommand(strSQL, dbConn)
             da = New System.Data.OleDb.OleDbDataAdapter(dbcom)
-            ' Fill adds to whatever rows dtLizenz already holds.
+            ' Fill adds to the rows dtLizenz holds, so the licences of a folder read before go first.
+            dtLizenz.Clear()
             da.Fill(dtLizenz)
             dtLizenz.DefaultView.Sort = "FreischaltungAm ASC"
             dgLizenzen.DataSource = dtLizenz.DefaultView
@@ -267,7 +268,8 @@ Public Class frmDBLokalEingabe
     End Sub
 
     Private Sub butBeenden_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butBeenden.Click
-        ' Answering Yes keeps the dialog open without saving. Any other answer closes it.
+        ' Answering Yes saves as Schreiben does, which closes the dialog once the data is written.
+        ' Any other answer closes it without saving.
         If butSchreiben.Enabled Then
             If MsgBox("Sie haben Änderungen an den Einstellungen vorgenommen, wollen Sie diese speichern?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) <> MsgBoxResult.Yes Then
                 If bolStart Then
@@ -275,6 +277,8 @@ Public Class frmDBLokalEingabe
                     aktGeaendert.IDHaupt = "Close"
                 End If
                 Close()
+            Else
+                butSchreiben_Click(sender, e)
             End If
         Else
             If bolStart Then
@@ -535,5 +539,6 @@ Public Class frmDBLokalEingabe
         frmOPT.ControlBox = False
         frmOPT.StartPosition = FormStartPosition.CenterParent
         frmOPT.ShowDialog(frmOwner)
+        frmOPT.Dispose()
     End Sub
 End Class

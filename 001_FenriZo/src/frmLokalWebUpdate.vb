@@ -330,8 +330,8 @@ Public Class frmLokalWebUpdate
 
     End Sub
     ''' <summary>
-    ''' Exceptions are caught here, so failures reach the UI through bolCopyFehler and the timer,
-    ''' not through e.Error in RunWorkerCompleted.
+    ''' Exceptions are shown here and set bolCopyFehler for the timer, then passed on to e.Error in
+    ''' RunWorkerCompleted.
     ''' </summary>
     Private Sub bgwCopyThread_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bgwCopyThread.DoWork
         Try
@@ -346,14 +346,18 @@ Public Class frmLokalWebUpdate
                 strCopyPgbDetailFileText = ""
                 intCopyPgbDetailFileValue = 0
                 intCopyPgbDetailFileMaximum = 0
-                pgbFile.Text = ""
-                pgbFile.Value = 0
-                pgbFile.Maximum = 0
+                ' The bar belongs to the UI thread, so it is reset there.
+                Me.Invoke(New MethodInvoker(Sub()
+                                                pgbFile.Text = ""
+                                                pgbFile.Value = 0
+                                                pgbFile.Maximum = 0
+                                            End Sub))
                 UpdateWebStart(Me, bgwCopyThread, bolNeueDaten)
                 e.Cancel = bgwCopyThread.CancellationPending
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
                 bolCopyFehler = True
+                Throw
             End Try
         Finally
         End Try

@@ -28,6 +28,8 @@ Module modDatenImportCD
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "RENBEDOR Reader")
+            ' the file of the pair that did open is released
+            If myConnRENBEDOR01 IsNot Nothing Then myConnRENBEDOR01.Dispose()
             Exit Function
         End Try
 
@@ -157,18 +159,20 @@ Module modDatenImportCD
         'Dateien überspielen
         shtLoop = 0
 
-        For Each recTabelle In tblTable.Rows
-            shtLoop += 1
-            Call MakeDatenCopy(CStr(recTabelle.Item("strTabelle")), CStr(recTabelle.Item("strID")))
-            frmAktFileCopy.proDateien.Value = shtLoop
-            frmAktFileCopy.proDateien.Refresh()
-        Next recTabelle
-
-        'Datenbank schliessen
-        myConnRENBEDOR01.Close()
-        myConnRENBEDOR01.Dispose()
-        myConnRENBEDOR02.Close()
-        myConnRENBEDOR02.Dispose()
+        Try
+            For Each recTabelle In tblTable.Rows
+                shtLoop += 1
+                Call MakeDatenCopy(CStr(recTabelle.Item("strTabelle")), CStr(recTabelle.Item("strID")))
+                frmAktFileCopy.proDateien.Value = shtLoop
+                frmAktFileCopy.proDateien.Refresh()
+            Next recTabelle
+        Finally
+            'Datenbank schliessen
+            myConnRENBEDOR01.Close()
+            myConnRENBEDOR01.Dispose()
+            myConnRENBEDOR02.Close()
+            myConnRENBEDOR02.Dispose()
+        End Try
 
 
         'Datenbank öffnen
@@ -182,20 +186,24 @@ Module modDatenImportCD
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "RENBEDOR Reader")
+            ' the file of the pair that did open is released
+            If myConnRENBEDOR01 IsNot Nothing Then myConnRENBEDOR01.Dispose()
             Exit Function
         End Try
 
         'Spezielle Funktion fuer die Abspeicherung der Indexdaten
-        Call MakeIndexGesamt()
+        Try
+            Call MakeIndexGesamt()
+        Finally
+            'Datenbank schliessen
+            myConnRENBEDOR01.Close()
+            myConnRENBEDOR01.Dispose()
+            myConnRENBEDOR02.Close()
+            myConnRENBEDOR02.Dispose()
+        End Try
         ' Value is only set after the call, so the bar stays at 10 while the index data is copied.
         frmAktFileCopy.proDateien.Value = 11
         frmAktFileCopy.proDateien.Refresh()
-
-        'Datenbank schliessen
-        myConnRENBEDOR01.Close()
-        myConnRENBEDOR01.Dispose()
-        myConnRENBEDOR02.Close()
-        myConnRENBEDOR02.Dispose()
 
 
         'Datenbank öffnen
@@ -209,11 +217,21 @@ Module modDatenImportCD
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "RENBEDOR Reader")
+            ' the file of the pair that did open is released
+            If myConnRENBEDOR01 IsNot Nothing Then myConnRENBEDOR01.Dispose()
             Exit Function
         End Try
 
         'Spezielle Funktion fuer die Abspeicherung der Indexseiten
-        Call MakeIndexSeiten()
+        Try
+            Call MakeIndexSeiten()
+        Finally
+            'Datenbank schliessen
+            myConnRENBEDOR01.Close()
+            myConnRENBEDOR01.Dispose()
+            myConnRENBEDOR02.Close()
+            myConnRENBEDOR02.Dispose()
+        End Try
         frmAktFileCopy.proDateien.Value = 12
         frmAktFileCopy.proDateien.Refresh()
         frmAktFileCopy.lblDateien.Text = ""
@@ -221,12 +239,6 @@ Module modDatenImportCD
 
         frmAktFileCopy.proDateien.Value = 12
         frmAktFileCopy.proDateien.Refresh()
-
-        'Datenbank schliessen
-        myConnRENBEDOR01.Close()
-        myConnRENBEDOR01.Dispose()
-        myConnRENBEDOR02.Close()
-        myConnRENBEDOR02.Dispose()
 
         'Positiv beantworten
         MakeDatenImportCD = True
@@ -314,8 +326,8 @@ Module modDatenImportCD
         daADB.InsertCommand = olcbSQL.GetInsertCommand
         daADB.UpdateCommand = olcbSQL.GetUpdateCommand
         ' If the target enforces a unique key and a copied key already exists, Update throws.
-        ' There is no catch here, so the exception leaves MakeDatenImportCD and the remaining
-        ' tables are not copied.
+        ' There is no catch here, so the exception leaves MakeDatenImportCD, after its Finally
+        ' has closed both files, and the remaining tables are not copied.
         daADB.Update(tblRENBEDOR)
         tblRENBEDOR.AcceptChanges()
         olcbSQL.Dispose()

@@ -37,45 +37,49 @@ Module modDatenImportRENBEDOR02
 
         Catch expException As Exception
             ' This point is reached when either file cannot be opened, before any table has been
-            ' touched.
+            ' touched. The old file may already be open and is released.
             MsgBox(expException.Message, MsgBoxStyle.Critical, "RENBEDOR Reader")
+            If myConnRENBEDOR02 IsNot Nothing Then myConnRENBEDOR02.Dispose()
             Return False
         End Try
 
         '--------------------------------------------------------------------------------------
         ' RENBEDOR03 Einstellungen übernehmen
-        MakeRENBEDORAktuellSchiene()
-        MakeRENBEDORAktuellStrasse()
-        MakeAppArtikel()
-        MakeAppArtikelArtikelgruppen()
-        MakeAppLizenzen()
-        MakeAppLizenzenArtikel()
-        MakeAppProdukt()
-        MakeAppProduktArtikel()
-        MakeAppProduktVersionen()
-        MakeAppProduktVersionenArtikel()
-        MakeCDProduktion()
-        MakeLizenzen()
-        MakeProduktgruppenArtikelgruppen()
-        MakeProduktgruppenArtikelgruppenArtikel()
-        MakeProduktgruppenstruktur()
-        MakeProduktgruppenstrukturAusnahmen()
-        ' This is the only step that receives a path. All others work only through the two open
-        ' connections.
-        MakeProduktVersionen(strRENBEDOR02Pfad)
-        MakeProduktVersionenArtikel()
-        MakeAppProduktgruppe()
-        MakeProduktgruppe()
-        MakeSoftwareClient()
-        MakeSoftwareServer()
+        Try
+            MakeRENBEDORAktuellSchiene()
+            MakeRENBEDORAktuellStrasse()
+            MakeAppArtikel()
+            MakeAppArtikelArtikelgruppen()
+            MakeAppLizenzen()
+            MakeAppLizenzenArtikel()
+            MakeAppProdukt()
+            MakeAppProduktArtikel()
+            MakeAppProduktVersionen()
+            MakeAppProduktVersionenArtikel()
+            MakeCDProduktion()
+            MakeLizenzen()
+            MakeProduktgruppenArtikelgruppen()
+            MakeProduktgruppenArtikelgruppenArtikel()
+            MakeProduktgruppenstruktur()
+            MakeProduktgruppenstrukturAusnahmen()
+            ' This is the only step that receives a path. All others work only through the two open
+            ' connections.
+            MakeProduktVersionen(strRENBEDOR02Pfad)
+            MakeProduktVersionenArtikel()
+            MakeAppProduktgruppe()
+            MakeProduktgruppe()
+            MakeSoftwareClient()
+            MakeSoftwareServer()
 
-        ' Fill and Update leave an already open connection open, so both connections stay open
-        ' through all steps and are closed only here. A step that throws skips these lines.
-        myConnRENBEDOR02.Close()
-        myConnRENBEDOR02.Dispose()
+        Finally
+            ' Fill and Update leave an already open connection open, so both connections stay open
+            ' through all steps and are closed only here, also when a step throws.
+            myConnRENBEDOR02.Close()
+            myConnRENBEDOR02.Dispose()
 
-        myConnRENBEDOR03.Close()
-        myConnRENBEDOR03.Dispose()
+            myConnRENBEDOR03.Close()
+            myConnRENBEDOR03.Dispose()
+        End Try
 
         Return True
     End Function

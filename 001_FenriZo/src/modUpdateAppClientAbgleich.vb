@@ -54,6 +54,7 @@ Module modUpdateAppClientAbgleich
         myConnData.Dispose()
         ' Runs only when bolMakeMD5Lokal is set. Otherwise every md5FGDCheck column stays DBNull.
         If bolMakeMD5Lokal = True Then Call MakeLocalMD5()
+        GetUpdateAppClientDaten = True
     End Function
 
     '********************
@@ -78,7 +79,7 @@ Module modUpdateAppClientAbgleich
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "RENBEDOR Reader")
         Finally
-            datRelDaten.Dispose()
+            If datRelDaten IsNot Nothing Then datRelDaten.Dispose()
             srcRelDaten.Dispose()
         End Try
 
@@ -105,7 +106,7 @@ Module modUpdateAppClientAbgleich
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "KV Reader")
         Finally
-            datRelDaten.Dispose()
+            If datRelDaten IsNot Nothing Then datRelDaten.Dispose()
             srcRelDaten.Dispose()
         End Try
 
@@ -133,7 +134,7 @@ Module modUpdateAppClientAbgleich
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "KV Reader")
         Finally
-            datRelDaten.Dispose()
+            If datRelDaten IsNot Nothing Then datRelDaten.Dispose()
             srcRelDaten.Dispose()
         End Try
 
@@ -166,7 +167,7 @@ Module modUpdateAppClientAbgleich
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "RENBEDOR Reader")
         Finally
-            datRelDaten.Dispose()
+            If datRelDaten IsNot Nothing Then datRelDaten.Dispose()
             srcRelDaten.Dispose()
         End Try
 
@@ -183,7 +184,7 @@ Module modUpdateAppClientAbgleich
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
-            datRelDaten.Dispose()
+            If datRelDaten IsNot Nothing Then datRelDaten.Dispose()
             srcRelDaten.Dispose()
         End Try
 
@@ -200,7 +201,7 @@ Module modUpdateAppClientAbgleich
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
-            datRelDaten.Dispose()
+            If datRelDaten IsNot Nothing Then datRelDaten.Dispose()
             srcRelDaten.Dispose()
         End Try
 
@@ -216,7 +217,7 @@ Module modUpdateAppClientAbgleich
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
-            datRelDaten.Dispose()
+            If datRelDaten IsNot Nothing Then datRelDaten.Dispose()
             srcRelDaten.Dispose()
         End Try
 
@@ -233,7 +234,7 @@ Module modUpdateAppClientAbgleich
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
-            datRelDaten.Dispose()
+            If datRelDaten IsNot Nothing Then datRelDaten.Dispose()
             srcRelDaten.Dispose()
         End Try
 
@@ -249,7 +250,7 @@ Module modUpdateAppClientAbgleich
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
-            datRelDaten.Dispose()
+            If datRelDaten IsNot Nothing Then datRelDaten.Dispose()
             srcRelDaten.Dispose()
         End Try
 
@@ -279,7 +280,7 @@ Module modUpdateAppClientAbgleich
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
-            datRelDaten.Dispose()
+            If datRelDaten IsNot Nothing Then datRelDaten.Dispose()
             srcRelDaten.Dispose()
         End Try
 
@@ -314,7 +315,7 @@ Module modUpdateAppClientAbgleich
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
-            datRelDaten.Dispose()
+            If datRelDaten IsNot Nothing Then datRelDaten.Dispose()
             srcRelDaten.Dispose()
         End Try
 
@@ -607,10 +608,11 @@ Module modUpdateAppClientAbgleich
             dsUpdate.Tables("pubRENBEDORAktuellSchiene").AcceptChanges()
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
         ' This sits after the Try block, so the window also closes when an error stops the pass
-        ' early. Rows and tables done before the error keep their values, and the rest stay
-        ' DBNull.
+        ' early. The error is shown; rows and tables done before it keep their values, and the
+        ' rest stay DBNull.
         myRENBEDORArt.Close()
         myRENBEDORArt.Dispose()
 

@@ -70,6 +70,7 @@ Module modUpdateGetClientDaten
             End If
         End If
 
+        GetUpdateClientDaten = True
     End Function
 
     Private Function WriteProduktgruppe() As String
@@ -97,7 +98,7 @@ Module modUpdateGetClientDaten
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
-            daData.Dispose()
+            If daData IsNot Nothing Then daData.Dispose()
             myCmd.Dispose()
         End Try
 
@@ -126,7 +127,7 @@ Module modUpdateGetClientDaten
             MsgBox(ex.Message, MsgBoxStyle.Critical, "KV Reader")
 
         Finally
-            daData.Dispose()
+            If daData IsNot Nothing Then daData.Dispose()
             myCmd.Dispose()
         End Try
 
@@ -153,7 +154,7 @@ Module modUpdateGetClientDaten
             MsgBox(ex.Message, MsgBoxStyle.Critical, "KV Reader")
 
         Finally
-            daData.Dispose()
+            If daData IsNot Nothing Then daData.Dispose()
             myCmd.Dispose()
         End Try
 
@@ -196,7 +197,7 @@ Module modUpdateGetClientDaten
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
-            daData.Dispose()
+            If daData IsNot Nothing Then daData.Dispose()
             myCmd.Dispose()
         End Try
 
@@ -230,7 +231,7 @@ Module modUpdateGetClientDaten
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
-            daData.Dispose()
+            If daData IsNot Nothing Then daData.Dispose()
             myCmd.Dispose()
         End Try
 
@@ -250,7 +251,7 @@ Module modUpdateGetClientDaten
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
-            daData.Dispose()
+            If daData IsNot Nothing Then daData.Dispose()
             myCmd.Dispose()
         End Try
 
@@ -275,7 +276,7 @@ Module modUpdateGetClientDaten
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
-            daData.Dispose()
+            If daData IsNot Nothing Then daData.Dispose()
             myCmd.Dispose()
         End Try
 
@@ -299,7 +300,7 @@ Module modUpdateGetClientDaten
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
-            daData.Dispose()
+            If daData IsNot Nothing Then daData.Dispose()
             myCmd.Dispose()
         End Try
 
@@ -332,7 +333,7 @@ Module modUpdateGetClientDaten
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
-            daData.Dispose()
+            If daData IsNot Nothing Then daData.Dispose()
             myCmd.Dispose()
         End Try
 
@@ -354,7 +355,7 @@ Module modUpdateGetClientDaten
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
-            daData.Dispose()
+            If daData IsNot Nothing Then daData.Dispose()
             myCmd.Dispose()
         End Try
 
@@ -386,7 +387,7 @@ Module modUpdateGetClientDaten
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
-            daData.Dispose()
+            If daData IsNot Nothing Then daData.Dispose()
             myCmd.Dispose()
         End Try
 
@@ -427,7 +428,7 @@ Module modUpdateGetClientDaten
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
-            daData.Dispose()
+            If daData IsNot Nothing Then daData.Dispose()
             myCmd.Dispose()
         End Try
 
@@ -551,7 +552,7 @@ Module modUpdateGetClientDaten
                     strDateinameOld = dr.Item("ArtikelDatei")
                 End If
                 'Irgendwie scheinen nicht alle PDF...
-                If dr.Item("ArtikelExt") = "pdf" Or dr.Item("ArtikelExt") = "fgp" Then
+                If dr.Item("ArtikelExt").ToString = "pdf" Or dr.Item("ArtikelExt").ToString = "fgp" Then
                     dr.BeginEdit()
                     If strDateinameOld <> "" Then
                         If File.Exists(strSYSDBPfad & "\" & strDateinameOld) Then
@@ -646,12 +647,12 @@ Module modUpdateGetClientDaten
             dsUpdate.Tables("pubRENBEDORAktuellSchiene").AcceptChanges()
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
         ' The window is closed after the Try, so it also closes when the checks stop on an error.
-        ' The empty Catch ends the remaining checks without a message, and tables not yet reached
-        ' keep md5FGDCheck as DBNull.
+        ' The Catch shows the error and ends the remaining checks, and tables not yet reached keep
+        ' md5FGDCheck as DBNull.
         pbForm.Close()
         pbForm.Dispose()
 

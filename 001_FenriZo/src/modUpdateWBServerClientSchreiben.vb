@@ -68,6 +68,7 @@ Module modUpdateWBServerClientSchreiben
 
             ' Close is called again below. A second Close on a closed connection does nothing.
             myConnData.Close()
+            WriteUpdateWBServerClient = True
 
         Catch ex As Exception
             subMeldung("Fehler Datenschreiben")

@@ -22,6 +22,23 @@ Public Class LizenzlistenTests
             Dim dgGrid As DataGridView = frmEinstellungen.dgLizenzen
             Assert.Equal(1, dgGrid.Rows.Count)
             Assert.Equal(New String() {"Lizenznummer", "Name", "Ort", "Lizenzkey", "Registrierung", "Freischaltung"}, SichtbareSpalten(dgGrid))
+
+            ' "Suchen" picks another data folder: the list shows its licence alone.
+            Dim strAnderer As String = DatenordnerMitLizenzen()
+            Dim tmrOrdner As New Timer With {.Interval = 50}
+            AddHandler tmrOrdner.Tick,
+                Sub()
+                    Dim frmOrdner As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f IsNot frmEinstellungen AndAlso f.Visible)
+                    If frmOrdner Is Nothing Then Exit Sub
+                    tmrOrdner.Dispose()
+                    ' Mono's folder dialog form; its owner is the FolderBrowserDialog
+                    CType(frmOrdner.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frmOrdner), FolderBrowserDialog).SelectedPath = strAnderer
+                    frmOrdner.DialogResult = DialogResult.OK
+                End Sub
+            tmrOrdner.Start()
+            frmEinstellungen.butPfadSuchen.PerformClick()
+            Assert.Equal(strAnderer, frmEinstellungen.txtPfad.Text)
+            Assert.Equal(1, dgGrid.Rows.Count)
         Finally
             frmEinstellungen.Dispose()
             RegDatenschreiben(strAlterPfad, strAlteZeit, strMsg)

@@ -83,12 +83,19 @@ Public Class ServerClientAbgleichTests
         Datenordner()
         Dim arrV1() As String = ServerDatei("v1.pdf", "Inhalt V1")
         Dim arrV2() As String = ServerDatei("v2.pdf", "Inhalt V2")
+        Dim arrP1() As String = ServerDatei("p1.pdf", "Inhalt P1")
         File.WriteAllText(Path.Combine(strSYSDBPfad, "v1.pdf"), "lokal beschädigt")
         File.WriteAllText(Path.Combine(strSYSDBPfad, "v2.pdf"), "Inhalt V2")
+        File.WriteAllText(Path.Combine(strSYSDBPfad, "p1.pdf"), "lokal beschädigt")
         Ausfuehren(strSYSDBPfad, "RENBEDOR3.fgd", "INSERT INTO staProduktgruppenstruktur (IDProduktgruppenStruktur, IDProduktgruppe) VALUES ('S1', 'PG1');" &
-            "INSERT INTO staProduktVersionen (IDProduktVersion, IDProduktgruppenStruktur, Titel, DateiLink, DateiDatei, md5FGD) VALUES ('V1', 'S1', 'Version 1', ?, 'v1.pdf', ?), ('V2', 'S1', 'Version 2', ?, 'v2.pdf', ?)", arrV1(0), arrV1(1), arrV2(0), arrV2(1))
+            "INSERT INTO staProduktVersionen (IDProduktVersion, IDProduktgruppenStruktur, Titel, DateiLink, DateiDatei, md5FGD) VALUES ('V1', 'S1', 'Version 1', ?, 'v1.pdf', ?), ('V2', 'S1', 'Version 2', ?, 'v2.pdf', ?);" &
+            "INSERT INTO pubRENBEDORAktuellStrasse (IDArtikel, ArtikelLink, ArtikelDatei, md5FGD) VALUES ('P1', ?, 'p1.pdf', ?)", arrV1(0), arrV1(1), arrV2(0), arrV2(1), arrP1(0), arrP1(1))
+        ' an article of the group without a file type, hashed before pubRENBEDORAktuellStrasse
+        Ausfuehren(strSYSDBPfad, "RENBEDOR3.fgd", "INSERT INTO staProduktgruppenArtikelgruppen (IDArtikelgruppe, IDArtikelgruppeParent) VALUES ('G1', 'PG1');" &
+            "INSERT INTO staProduktgruppenArtikelgruppenArtikel (IDArtikelArtikelgruppen, IDArtikel, IDArtikelgruppe, ArtikelExt) VALUES ('AA1', 'A1', 'G1', NULL)")
         Dim dsServer As New DataSet
         ServerTabelle(dsServer, "staProduktVersionen", "IDProduktVersion, IDProduktgruppenStruktur, Titel, DateiLink, DateiDatei, md5FGD", {"V1", "S1", "Version 1", arrV1(0), "v1.pdf", arrV1(1)}, {"V2", "S1", "Version 2 neu", arrV2(0), "v2.pdf", arrV2(1)})
+        ServerTabelle(dsServer, "pubRENBEDORAktuellStrasse", "IDArtikel, ArtikelLink, ArtikelDatei, md5FGD", {"P1", arrP1(0), "p1.pdf", arrP1(1)})
         Dim dsUpdate As New DataSet
         bolMakeMD5Lokal = True
         Try
@@ -98,6 +105,7 @@ Public Class ServerClientAbgleichTests
 
             MakeServerClientAbgleich(dsUpdate, dsServer, "PG1", Now, Now, False)
             Assert.Equal("V1:anders+Datei V2:anders", Geflaggt(dsUpdate, "staProduktVersionen"))
+            Assert.Equal("P1:anders+Datei", Geflaggt(dsUpdate, "pubRENBEDORAktuellStrasse"))
         Finally
             bolMakeMD5Lokal = False
         End Try
@@ -125,6 +133,23 @@ Public Class ServerClientAbgleichTests
         Assert.Equal("L1", Lokal("SELECT group_concat(IDLink) FROM vgAppArtikelLink"))
         Assert.Equal(0L, Lokal("SELECT COUNT(*) FROM vgArtikelLink"))
         Assert.Equal(0L, Lokal("SELECT COUNT(*) FROM staAppArtikel"))
+
+        ' Loading again into the same dataset shows each table's error (answered here) and goes on.
+        Dim dsClient As New DataSet
+        GetUpdateAppClientDaten(dsClient)
+        Dim tmrMeldung As New Windows.Forms.Timer With {.Interval = 50}
+        AddHandler tmrMeldung.Tick,
+            Sub()
+                Dim frmMeldung As Windows.Forms.Form = Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().FirstOrDefault(Function(f) f.Visible)
+                If frmMeldung IsNot Nothing Then frmMeldung.AcceptButton.PerformClick()
+            End Sub
+        tmrMeldung.Start()
+        Try
+            GetUpdateAppClientDaten(dsClient)
+        Finally
+            tmrMeldung.Dispose()
+        End Try
+        Assert.Equal(1, dsClient.Tables("vgArtikelLink").Rows.Count)
     End Sub
 
 End Class
