@@ -10,7 +10,7 @@ Module modUpdateGetWBClientDaten
     ''' <summary>
     ''' Makes sure FSVWB.fgd exists, extracting it once if it is missing, then fills dsClientDaten
     ''' with a staWoerterbuchProduktion table. Returns False if the file is still missing or a
-    ''' connection cannot be opened.
+    ''' connection cannot be opened. A failed query throws to the caller.
     ''' </summary>
     Public Function GetUpdateWBClientDaten(ByRef dsClientDaten As DataSet) As Boolean
 
@@ -40,13 +40,16 @@ Module modUpdateGetWBClientDaten
         ' That DataSet must not already hold staWoerterbuchProduktion, or Tables.Add throws.
         dsUpdate = dsClientDaten
 
-        GetAppWBArtikel()
+        ' A failed query leaves through here to the caller; the connections are closed first.
+        Try
+            GetAppWBArtikel()
+        Finally
+            myConnData.Close()
+            myConnData.Dispose()
 
-        myConnData.Close()
-        myConnData.Dispose()
-
-        myConnWBData.Close()
-        myConnWBData.Dispose()
+            myConnWBData.Close()
+            myConnWBData.Dispose()
+        End Try
 
         GetUpdateWBClientDaten = True
 
@@ -62,13 +65,14 @@ Module modUpdateGetWBClientDaten
         Dim dtApp As New DataTable
         sql = "SELECT IDArtikel, IDWoerterbuchProduktion"
         sql &= " FROM staAppArtikel"
-        sql &= " WHERE (IDWoerterbuchProduktion IS NOT NULL) OR (IDWoerterbuchProduktion <>'')"
+        sql &= " WHERE (IDWoerterbuchProduktion IS NOT NULL) AND (IDWoerterbuchProduktion <>'')"
 
         myCommand = New OleDbCommand(sql, myConnData)
         Try
             myDataAdapter = New OleDbDataAdapter(myCommand)
             myDataAdapter.Fill(dtApp)
         Catch ex As Exception
+            Throw
         Finally
             myDataAdapter.Dispose()
             myCommand.Dispose()
@@ -108,6 +112,7 @@ Module modUpdateGetWBClientDaten
             myDataAdapter = New OleDbDataAdapter(myCommand)
             myDataAdapter.Fill(dtWoerterbuchProduktion)
         Catch ex As Exception
+            Throw
         Finally
             myDataAdapter.Dispose()
             myCommand.Dispose()

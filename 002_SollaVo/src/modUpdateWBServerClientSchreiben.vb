@@ -41,7 +41,8 @@ Module modUpdateWBServerClientSchreiben
             Exit Function
         End Try
 
-
+        ' Each call starts its own log, so the entries of an earlier run are not handed on again.
+        strAktMeldung = ""
         ' These must be set before WriteStruktur is called, because it takes no parameters.
         dsUpdate = dsClientUPDaten
         aktRENBEDORService = aktLocalRENBEDORService
@@ -54,6 +55,7 @@ Module modUpdateWBServerClientSchreiben
         Try
             WriteStruktur()
             myConnData.Close()
+            WriteUpdateWBServerClient = True
         Catch ex As Exception
             ' Any error skips all remaining editions. No transaction wraps the writes, so editions
             ' handled before the error stay written.

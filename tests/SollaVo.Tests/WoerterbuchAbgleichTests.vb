@@ -77,6 +77,10 @@ Public Class WoerterbuchAbgleichTests
         Assert.Equal("upAenderung,upDownload", Flags("WB5"))
         ' NULL against False or "" is no change.
         Assert.Equal(5, dtUp.Rows.Count)
+
+        ' A data file whose app articles cannot be read gives an error, not a compare against no headers.
+        Ausfuehren(strPfad, "RENBEDOR3.fgd", "DROP TABLE staAppArtikel")
+        Assert.ThrowsAny(Of Exception)(Function() MakeWBServerClientAbgleich(New DataSet, dsServer))
     End Sub
 
 End Class

@@ -45,7 +45,7 @@ Public Class WoerterbuchSchreibenTests
             dt.Rows.Add("SWB3", "Weg", "", Now, Now, Now, 1, 1, True, True, False, False, True)
 
             Dim strMeldung As String = ""
-            WriteUpdateWBServerClient(dsUp, strMeldung, New RENBEDORService, "1", "INFO", "INFO", "AAAAA-BBBBB-CCCCC-DDDDD-EEEEE-FFFFF", "FFFFF-AAAAA-BBBBB-CCCCC-DDDDD-EEEEE", "EEEEE-FFFFF-AAAAA-BBBBB-CCCCC-DDDDD")
+            Assert.True(WriteUpdateWBServerClient(dsUp, strMeldung, New RENBEDORService, "1", "INFO", "INFO", "AAAAA-BBBBB-CCCCC-DDDDD-EEEEE-FFFFF", "FFFFF-AAAAA-BBBBB-CCCCC-DDDDD-EEEEE", "EEEEE-FFFFF-AAAAA-BBBBB-CCCCC-DDDDD"))
 
             Assert.DoesNotContain("Fehler", strMeldung)
             Assert.Equal("SWB1:Geändert,SWB2:Neu", Wert(strPfad, "FSVWB.fgd", "SELECT group_concat(x) FROM (SELECT IDWoerterbuchProduktion || ':' || Bezeichnung AS x FROM staWoerterbuchProduktion ORDER BY 1)"))
