@@ -20,7 +20,7 @@ Friend Module TestHilfe
 
     ' Empty database that the build of a part makes from Datenbank/<NAME>.sql into its obj/Datenbank.
     Friend Function Vorlage(ByVal strName As String) As String
-        Return Directory.GetDirectories(Projektordner()).Select(Function(d) Path.Combine(d, "src", "obj", "Datenbank", strName & ".fgd")).First(AddressOf File.Exists)
+        Return Directory.GetDirectories(Path.Combine(Projektordner(), "src")).Select(Function(d) Path.Combine(d, "obj", "Datenbank", strName & ".fgd")).First(AddressOf File.Exists)
     End Function
 
     Friend Sub Ausfuehren(ByVal strPfad As String, ByVal strDatei As String, ByVal strSQL As String, ByVal ParamArray arrWerte() As Object)
