@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Windows.Forms
 Imports Mono.Data.Sqlite
 
-' Deleting a licence in the settings dialog (F4): the row deleted in the list leaves the database
+' Deleting a licence in the settings dialog: the row deleted in the list leaves the database
 ' through the DELETE that the command builder supplies during the adapter's Update.
 Public Class LizenzLoeschenTests
 

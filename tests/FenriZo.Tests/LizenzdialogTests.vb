@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Windows.Forms
 Imports Mono.Data.Sqlite
 
-' The licence dialog (F5) as the settings dialog opens it: new and edited licences reach the
+' The licence dialog as the settings dialog opens it: new and edited licences reach the
 ' database, and navigation stays within the rows.
 Public Class LizenzdialogTests
 

@@ -1,6 +1,6 @@
 Imports System.Windows.Forms
 
-' The licence lists of the settings dialog (F2) and of the web update (F7), opened as the program
+' The licence lists of the settings dialog and of the web update, opened as the program
 ' opens them: the grids show the data folder's licences with the form's column layout.
 Public Class LizenzlistenTests
 

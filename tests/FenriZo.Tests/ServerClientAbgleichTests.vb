@@ -2,7 +2,7 @@ Imports System.ComponentModel
 Imports System.IO
 
 ' The compare of the server's content with the local RENBEDOR3.fgd and the write of the flagged
-' rows (F7), as GetWebdatenAbo / GetWebdatenEinzel run them. The server's answer is built here;
+' rows, as GetWebdatenAbo / GetWebdatenEinzel run them. The server's answer is built here;
 ' its file links point at files of a folder (file: URLs).
 Public Class ServerClientAbgleichTests
 

@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 Imports System.IO
 
-' The web update (F7) against the update-server stand-in: UpdateWebStart as the dialog's worker
+' The web update against the update-server stand-in: UpdateWebStart as the dialog's worker
 ' runs it, the product groups the dialog fetches first, and the file hash of the local check.
 <Collection("UpdateServer")>
 Public Class WebUpdateTests

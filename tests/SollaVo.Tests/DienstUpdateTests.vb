@@ -1,7 +1,7 @@
 Imports SollaVo
 
 ''' <summary>
-''' The service's daily run (S1): the half-year reference date and UpdateWebStart on the
+''' The service's daily run: the half-year reference date and UpdateWebStart on the
 ''' single-user licences of a data folder.
 ''' </summary>
 Public Class DienstUpdateTests

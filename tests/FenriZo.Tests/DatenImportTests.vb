@@ -1,8 +1,8 @@
 Imports System.IO
 Imports System.Windows.Forms
 
-' F3: the import of a source folder into a new data folder, as frmFileCopy runs it.
-Public Class F3DatenImportTests
+' The import of a source folder into a new data folder, as frmFileCopy runs it.
+Public Class DatenImportTests
 
     <Fact>
     Public Sub frmFileCopy_kopiert_Quellordner_uebernimmt_TEMP_Daten_und_fuellt_RENBEDOR3()

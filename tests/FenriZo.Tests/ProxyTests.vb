@@ -1,7 +1,7 @@
 Imports System.Net
 
-' F6: the proxy dialog as the settings dialog opens it; GetProxydaten applies what it saved.
-Public Class F6ProxyTests
+' The proxy dialog as the settings dialog opens it; GetProxydaten applies what it saved.
+Public Class ProxyTests
 
     Private Shared Sub ProxyEintragen(ByVal strServer As String, ByVal strPort As String, ByVal strUser As String, ByVal strPasswort As String)
         Dim fehler = BeimDialog(Of frmOPTKonfiguration)(

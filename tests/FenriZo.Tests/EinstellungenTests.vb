@@ -1,7 +1,7 @@
 Imports System.IO
 
-' F2: what the settings dialog rests on.
-Public Class F2EinstellungenTests
+' What the settings dialog rests on.
+Public Class EinstellungenTests
 
     <Fact>
     Public Sub CheckDBLizenzen_loescht_doppelte_Lizenzen_und_setzt_deren_Updatedatum_zurueck()

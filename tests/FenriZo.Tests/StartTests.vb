@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 
-' F1: the start form opens the settings dialog first; "Beenden" there ends the program.
-Public Class F1StartTests
+' The start form opens the settings dialog first; "Beenden" there ends the program.
+Public Class StartTests
 
     <Fact>
     Public Sub Beenden_in_den_Einstellungen_schliesst_frmHaupt_ohne_Web_Update()
