@@ -205,7 +205,7 @@ Public Class frmDBLokalEingabe
 
     End Sub
 
-    Private Sub frmMitarbeiterEingabe_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmDBLokalEingabe_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Text = " "
 
         bolAufbau = True
@@ -241,7 +241,7 @@ Public Class frmDBLokalEingabe
         bolHeadclick = True
     End Sub
 
-    Private Sub dgVorlagen_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles dgLizenzen.MouseUp
+    Private Sub dgLizenzen_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles dgLizenzen.MouseUp
         If Not bolAufbau Then
             If bolHeadclick Then
                 bolHeadclick = False
@@ -349,14 +349,14 @@ Public Class frmDBLokalEingabe
 
                     If bolDataPath Then
                         'Dateien und Ordner kopieren, Quellpfad suchen
-                        Dim testFileDialogD As New OpenFileDialog
+                        Dim dlgQuelldatei As New OpenFileDialog
                         strMsg = System.IO.Path.GetDirectoryName(strOrdnerNew)
-                        testFileDialogD.Multiselect = False
-                        testFileDialogD.RestoreDirectory = True
-                        testFileDialogD.Filter = ("RENBEDOR Datei (RENBEDOR.fgd)|RENBEDOR.fgd")
-                        testFileDialogD.FilterIndex = 1
-                        If testFileDialogD.ShowDialog = Windows.Forms.DialogResult.OK Then
-                            strOrderOld = testFileDialogD.FileName
+                        dlgQuelldatei.Multiselect = False
+                        dlgQuelldatei.RestoreDirectory = True
+                        dlgQuelldatei.Filter = ("RENBEDOR Datei (RENBEDOR.fgd)|RENBEDOR.fgd")
+                        dlgQuelldatei.FilterIndex = 1
+                        If dlgQuelldatei.ShowDialog = Windows.Forms.DialogResult.OK Then
+                            strOrderOld = dlgQuelldatei.FileName
                             ' The copy source is the folder of the selected RENBEDOR.fgd, not the
                             ' file.
                             strOrderOld = System.IO.Path.GetDirectoryName(strOrderOld)

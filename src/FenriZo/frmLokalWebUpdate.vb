@@ -67,17 +67,17 @@ Public Class frmLokalWebUpdate
             ' Write access is checked on both the data folder and RENBEDOR3.fgd. Either failing
             ' hides everything except Beenden. An empty strSYSDBPfad skips the check.
             If strSYSDBPfad <> "" Then
-                Dim bolDatenpfadSchreibenNotwendig As Boolean = True
-                Dim drDatenPfadRechte As AccessRightsDetail = CheckAccountRights(strSYSDBPfad)
+                Dim bolSchreibrechteVorhanden As Boolean = True
+                Dim aktDatenPfadRechte As AccessRightsDetail = CheckAccountRights(strSYSDBPfad)
                 ' Full control or write right is enough for each of the two checks.
-                If Not (drDatenPfadRechte.bolFullControl Or drDatenPfadRechte.bolWrite) Then
-                    bolDatenpfadSchreibenNotwendig = False
+                If Not (aktDatenPfadRechte.bolFullControl Or aktDatenPfadRechte.bolWrite) Then
+                    bolSchreibrechteVorhanden = False
                 End If
-                drDatenPfadRechte = CheckAccountRights(strSYSDBPfad & "\RENBEDOR3.fgd")
-                If Not (drDatenPfadRechte.bolFullControl Or drDatenPfadRechte.bolWrite) Then
-                    bolDatenpfadSchreibenNotwendig = False
+                aktDatenPfadRechte = CheckAccountRights(strSYSDBPfad & "\RENBEDOR3.fgd")
+                If Not (aktDatenPfadRechte.bolFullControl Or aktDatenPfadRechte.bolWrite) Then
+                    bolSchreibrechteVorhanden = False
                 End If
-                If Not bolDatenpfadSchreibenNotwendig Then
+                If Not bolSchreibrechteVorhanden Then
                     MessageBox.Show("Das Update kann nicht durchgeführt werden, das Sie keine Schreiberechte für den Datenordener und/oder den Datenfile besitzen!", "Schreiberechte nicht vorhanden", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     butDetails.Visible = False
                     butRENBEDORUpdate.Visible = False

@@ -332,7 +332,7 @@ Module modUpdateAppClientAbgleich
         Dim mydr As DataRow
         Dim lngFortschritt As Long = 0
         Dim lngMax As Long = 0
-        Dim myRENBEDORArt As New frmMD5Fortschritt
+        Dim pbForm As New frmMD5Fortschritt
 
         Dim LocalMD5 As String
         Dim DateiName As String
@@ -341,22 +341,22 @@ Module modUpdateAppClientAbgleich
 
             ' The window is shown modeless and kept on top, because hashing runs on the UI thread
             ' and the caller keeps control flow.
-            myRENBEDORArt.TopMost = True
-            myRENBEDORArt.Show()
+            pbForm.TopMost = True
+            pbForm.Show()
 
             'Artikel - staAppArtikel
             lngMax = dsUpdate.Tables("staAppArtikel").Rows.Count
             ' Example: a table of 250 rows shows "0 von 250 Dateien überprüft" first and "250 von
             ' 250" after the last row. An empty table shows "0 von 0" and its loop does not run.
-            myRENBEDORArt.pgbDetail.Text = "0 von " & lngMax & " Dateien überprüft"
+            pbForm.pgbDetail.Text = "0 von " & lngMax & " Dateien überprüft"
             lngFortschritt = 0
             ' The counter is reset for each table, and Value never passes Maximum because both
             ' count rows of the same table.
-            myRENBEDORArt.pgbDetail.Value = 0
-            myRENBEDORArt.pgbDetail.Maximum = lngMax
-            myRENBEDORArt.pgbDetail.Refresh()
-            myRENBEDORArt.lblNachrichten.Text = "Einzel-Artikel - Lokale Dateien werden überprüft"
-            myRENBEDORArt.lblNachrichten.Refresh()
+            pbForm.pgbDetail.Value = 0
+            pbForm.pgbDetail.Maximum = lngMax
+            pbForm.pgbDetail.Refresh()
+            pbForm.lblNachrichten.Text = "Einzel-Artikel - Lokale Dateien werden überprüft"
+            pbForm.lblNachrichten.Refresh()
 
             For Each mydr In dsUpdate.Tables("staAppArtikel").Rows
                 lngFortschritt = lngFortschritt + 1
@@ -380,9 +380,9 @@ Module modUpdateAppClientAbgleich
                     mydr.Item("md5FGDCheck") = ""
                 End If
                 mydr.EndEdit()
-                myRENBEDORArt.pgbDetail.Text = lngFortschritt & " von " & lngMax & " Dateien überprüft"
-                myRENBEDORArt.pgbDetail.Value = lngFortschritt
-                myRENBEDORArt.pgbDetail.Refresh()
+                pbForm.pgbDetail.Text = lngFortschritt & " von " & lngMax & " Dateien überprüft"
+                pbForm.pgbDetail.Value = lngFortschritt
+                pbForm.pgbDetail.Refresh()
                 ' Lets the window repaint between files. Other queued UI events also run here,
                 ' while the tables are being edited.
                 Application.DoEvents()
@@ -394,13 +394,13 @@ Module modUpdateAppClientAbgleich
 
             'Produkte - staAppProdukt
             lngMax = dsUpdate.Tables("staAppProdukt").Rows.Count
-            myRENBEDORArt.pgbDetail.Text = "0 von " & lngMax & " Dateien überprüft"
+            pbForm.pgbDetail.Text = "0 von " & lngMax & " Dateien überprüft"
             lngFortschritt = 0
-            myRENBEDORArt.pgbDetail.Value = 0
-            myRENBEDORArt.pgbDetail.Maximum = lngMax
-            myRENBEDORArt.pgbDetail.Refresh()
-            myRENBEDORArt.lblNachrichten.Text = "Einzel-Produkt - Lokale Dateien werden überprüft"
-            myRENBEDORArt.lblNachrichten.Refresh()
+            pbForm.pgbDetail.Value = 0
+            pbForm.pgbDetail.Maximum = lngMax
+            pbForm.pgbDetail.Refresh()
+            pbForm.lblNachrichten.Text = "Einzel-Produkt - Lokale Dateien werden überprüft"
+            pbForm.lblNachrichten.Refresh()
 
             For Each mydr In dsUpdate.Tables("staAppProdukt").Rows
                 lngFortschritt = lngFortschritt + 1
@@ -422,9 +422,9 @@ Module modUpdateAppClientAbgleich
                     mydr.Item("md5FGDCheck") = ""
                 End If
                 mydr.EndEdit()
-                myRENBEDORArt.pgbDetail.Text = lngFortschritt & " von " & lngMax & " Dateien überprüft"
-                myRENBEDORArt.pgbDetail.Value = lngFortschritt
-                myRENBEDORArt.pgbDetail.Refresh()
+                pbForm.pgbDetail.Text = lngFortschritt & " von " & lngMax & " Dateien überprüft"
+                pbForm.pgbDetail.Value = lngFortschritt
+                pbForm.pgbDetail.Refresh()
                 Application.DoEvents()
             Next
             dsUpdate.Tables("staAppProdukt").AcceptChanges()
@@ -432,13 +432,13 @@ Module modUpdateAppClientAbgleich
 
             'Produkt-Artikel - staAppProduktArtikel
             lngMax = dsUpdate.Tables("staAppProduktArtikel").Rows.Count
-            myRENBEDORArt.pgbDetail.Text = "0 von " & lngMax & " Dateien überprüft"
+            pbForm.pgbDetail.Text = "0 von " & lngMax & " Dateien überprüft"
             lngFortschritt = 0
-            myRENBEDORArt.pgbDetail.Value = 0
-            myRENBEDORArt.pgbDetail.Maximum = lngMax
-            myRENBEDORArt.pgbDetail.Refresh()
-            myRENBEDORArt.lblNachrichten.Text = "Einzel-Produkt-Artikel - Lokale Dateien werden überprüft"
-            myRENBEDORArt.lblNachrichten.Refresh()
+            pbForm.pgbDetail.Value = 0
+            pbForm.pgbDetail.Maximum = lngMax
+            pbForm.pgbDetail.Refresh()
+            pbForm.lblNachrichten.Text = "Einzel-Produkt-Artikel - Lokale Dateien werden überprüft"
+            pbForm.lblNachrichten.Refresh()
             For Each mydr In dsUpdate.Tables("staAppProduktArtikel").Rows
                 lngFortschritt = lngFortschritt + 1
                 LocalMD5 = ""
@@ -458,22 +458,22 @@ Module modUpdateAppClientAbgleich
                     mydr.Item("md5FGDCheck") = ""
                 End If
                 mydr.EndEdit()
-                myRENBEDORArt.pgbDetail.Text = lngFortschritt & " von " & lngMax & " Dateien überprüft"
-                myRENBEDORArt.pgbDetail.Value = lngFortschritt
-                myRENBEDORArt.pgbDetail.Refresh()
+                pbForm.pgbDetail.Text = lngFortschritt & " von " & lngMax & " Dateien überprüft"
+                pbForm.pgbDetail.Value = lngFortschritt
+                pbForm.pgbDetail.Refresh()
                 Application.DoEvents()
             Next
             dsUpdate.Tables("staAppProduktArtikel").AcceptChanges()
 
             'Produkt-Version - staAppProduktVersionen
             lngMax = dsUpdate.Tables("staAppProduktVersionen").Rows.Count
-            myRENBEDORArt.pgbDetail.Text = "0 von " & lngMax & " Dateien überprüft"
+            pbForm.pgbDetail.Text = "0 von " & lngMax & " Dateien überprüft"
             lngFortschritt = 0
-            myRENBEDORArt.pgbDetail.Value = 0
-            myRENBEDORArt.pgbDetail.Maximum = lngMax
-            myRENBEDORArt.pgbDetail.Refresh()
-            myRENBEDORArt.lblNachrichten.Text = "Einzel-PV - Lokale Dateien werden überprüft"
-            myRENBEDORArt.lblNachrichten.Refresh()
+            pbForm.pgbDetail.Value = 0
+            pbForm.pgbDetail.Maximum = lngMax
+            pbForm.pgbDetail.Refresh()
+            pbForm.lblNachrichten.Text = "Einzel-PV - Lokale Dateien werden überprüft"
+            pbForm.lblNachrichten.Refresh()
             For Each mydr In dsUpdate.Tables("staAppProduktVersionen").Rows
                 lngFortschritt = lngFortschritt + 1
                 LocalMD5 = ""
@@ -494,9 +494,9 @@ Module modUpdateAppClientAbgleich
                     mydr.Item("md5FGDCheck") = ""
                 End If
                 mydr.EndEdit()
-                myRENBEDORArt.pgbDetail.Text = lngFortschritt & " von " & lngMax & " Dateien überprüft"
-                myRENBEDORArt.pgbDetail.Value = lngFortschritt
-                myRENBEDORArt.pgbDetail.Refresh()
+                pbForm.pgbDetail.Text = lngFortschritt & " von " & lngMax & " Dateien überprüft"
+                pbForm.pgbDetail.Value = lngFortschritt
+                pbForm.pgbDetail.Refresh()
                 Application.DoEvents()
             Next
             dsUpdate.Tables("staAppProduktVersionen").AcceptChanges()
@@ -504,13 +504,13 @@ Module modUpdateAppClientAbgleich
 
             'Produkt-PV-Artikel - staAppProduktVersionenArtikel
             lngMax = dsUpdate.Tables("staAppProduktVersionenArtikel").Rows.Count
-            myRENBEDORArt.pgbDetail.Text = "0 von " & lngMax & " Dateien überprüft"
+            pbForm.pgbDetail.Text = "0 von " & lngMax & " Dateien überprüft"
             lngFortschritt = 0
-            myRENBEDORArt.pgbDetail.Value = 0
-            myRENBEDORArt.pgbDetail.Maximum = lngMax
-            myRENBEDORArt.pgbDetail.Refresh()
-            myRENBEDORArt.lblNachrichten.Text = "Einzel-PV-Artikel - Lokale Dateien werden überprüft"
-            myRENBEDORArt.lblNachrichten.Refresh()
+            pbForm.pgbDetail.Value = 0
+            pbForm.pgbDetail.Maximum = lngMax
+            pbForm.pgbDetail.Refresh()
+            pbForm.lblNachrichten.Text = "Einzel-PV-Artikel - Lokale Dateien werden überprüft"
+            pbForm.lblNachrichten.Refresh()
             For Each mydr In dsUpdate.Tables("staAppProduktVersionenArtikel").Rows
                 lngFortschritt = lngFortschritt + 1
                 LocalMD5 = ""
@@ -530,22 +530,22 @@ Module modUpdateAppClientAbgleich
                     mydr.Item("md5FGDCheck") = ""
                 End If
                 mydr.EndEdit()
-                myRENBEDORArt.pgbDetail.Text = lngFortschritt & " von " & lngMax & " Dateien überprüft"
-                myRENBEDORArt.pgbDetail.Value = lngFortschritt
-                myRENBEDORArt.pgbDetail.Refresh()
+                pbForm.pgbDetail.Text = lngFortschritt & " von " & lngMax & " Dateien überprüft"
+                pbForm.pgbDetail.Value = lngFortschritt
+                pbForm.pgbDetail.Refresh()
                 Application.DoEvents()
             Next
             dsUpdate.Tables("staAppProduktVersionenArtikel").AcceptChanges()
 
             'RENBEDOR-Aktuell-Straße - pubRENBEDORAktuellStrasse
             lngMax = dsUpdate.Tables("pubRENBEDORAktuellStrasse").Rows.Count
-            myRENBEDORArt.pgbDetail.Text = "0 von " & lngMax & " Dateien überprüft"
+            pbForm.pgbDetail.Text = "0 von " & lngMax & " Dateien überprüft"
             lngFortschritt = 0
-            myRENBEDORArt.pgbDetail.Value = 0
-            myRENBEDORArt.pgbDetail.Maximum = lngMax
-            myRENBEDORArt.pgbDetail.Refresh()
-            myRENBEDORArt.lblNachrichten.Text = "RENBEDOR Aktuell Straße - Lokale Dateien werden überprüft"
-            myRENBEDORArt.lblNachrichten.Refresh()
+            pbForm.pgbDetail.Value = 0
+            pbForm.pgbDetail.Maximum = lngMax
+            pbForm.pgbDetail.Refresh()
+            pbForm.lblNachrichten.Text = "RENBEDOR Aktuell Straße - Lokale Dateien werden überprüft"
+            pbForm.lblNachrichten.Refresh()
             For Each mydr In dsUpdate.Tables("pubRENBEDORAktuellStrasse").Rows
                 lngFortschritt = lngFortschritt + 1
                 LocalMD5 = ""
@@ -565,22 +565,22 @@ Module modUpdateAppClientAbgleich
                     mydr.Item("md5FGDCheck") = ""
                 End If
                 mydr.EndEdit()
-                myRENBEDORArt.pgbDetail.Text = lngFortschritt & " von " & lngMax & " Dateien überprüft"
-                myRENBEDORArt.pgbDetail.Value = lngFortschritt
-                myRENBEDORArt.pgbDetail.Refresh()
+                pbForm.pgbDetail.Text = lngFortschritt & " von " & lngMax & " Dateien überprüft"
+                pbForm.pgbDetail.Value = lngFortschritt
+                pbForm.pgbDetail.Refresh()
                 Application.DoEvents()
             Next
             dsUpdate.Tables("pubRENBEDORAktuellStrasse").AcceptChanges()
 
             'RENBEDOR-Aktuell-Schiene - pubRENBEDORAktuellSchiene
             lngMax = dsUpdate.Tables("pubRENBEDORAktuellSchiene").Rows.Count
-            myRENBEDORArt.pgbDetail.Text = "0 von " & lngMax & " Dateien überprüft"
+            pbForm.pgbDetail.Text = "0 von " & lngMax & " Dateien überprüft"
             lngFortschritt = 0
-            myRENBEDORArt.pgbDetail.Value = 0
-            myRENBEDORArt.pgbDetail.Maximum = lngMax
-            myRENBEDORArt.pgbDetail.Refresh()
-            myRENBEDORArt.lblNachrichten.Text = "RENBEDOR Aktuell Schiene - Lokale Dateien werden überprüft"
-            myRENBEDORArt.lblNachrichten.Refresh()
+            pbForm.pgbDetail.Value = 0
+            pbForm.pgbDetail.Maximum = lngMax
+            pbForm.pgbDetail.Refresh()
+            pbForm.lblNachrichten.Text = "RENBEDOR Aktuell Schiene - Lokale Dateien werden überprüft"
+            pbForm.lblNachrichten.Refresh()
             For Each mydr In dsUpdate.Tables("pubRENBEDORAktuellSchiene").Rows
                 lngFortschritt = lngFortschritt + 1
                 LocalMD5 = ""
@@ -600,9 +600,9 @@ Module modUpdateAppClientAbgleich
                     mydr.Item("md5FGDCheck") = ""
                 End If
                 mydr.EndEdit()
-                myRENBEDORArt.pgbDetail.Text = lngFortschritt & " von " & lngMax & " Dateien überprüft"
-                myRENBEDORArt.pgbDetail.Value = lngFortschritt
-                myRENBEDORArt.pgbDetail.Refresh()
+                pbForm.pgbDetail.Text = lngFortschritt & " von " & lngMax & " Dateien überprüft"
+                pbForm.pgbDetail.Value = lngFortschritt
+                pbForm.pgbDetail.Refresh()
                 Application.DoEvents()
             Next
             dsUpdate.Tables("pubRENBEDORAktuellSchiene").AcceptChanges()
@@ -613,8 +613,8 @@ Module modUpdateAppClientAbgleich
         ' This sits after the Try block, so the window also closes when an error stops the pass
         ' early. The error is shown; rows and tables done before it keep their values, and the
         ' rest stay DBNull.
-        myRENBEDORArt.Close()
-        myRENBEDORArt.Dispose()
+        pbForm.Close()
+        pbForm.Dispose()
 
     End Sub
 

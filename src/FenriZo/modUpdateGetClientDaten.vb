@@ -445,7 +445,7 @@ Module modUpdateGetClientDaten
         Dim lCountProzess As Long = 0
         Dim pbForm As frmMD5Fortschritt = New frmMD5Fortschritt
         Dim strDateinameMD5 As String
-        Dim strDateinameOld As String
+        Dim strDateiname As String
 
         Try
             ' Keeps the progress window above other windows while files are checked.
@@ -467,17 +467,17 @@ Module modUpdateGetClientDaten
             For Each dr In dsUpdate.Tables("staProduktVersionen").Rows
                 lCountProzess = lCountProzess + 1
                 strDateinameMD5 = ""
-                strDateinameOld = ""
+                strDateiname = ""
                 ' Versions take their file name from DateiDatei; all other tables use ArtikelDatei.
                 If Not IsDBNull(dr.Item("DateiDatei")) Then
-                    strDateinameOld = dr.Item("DateiDatei")
+                    strDateiname = dr.Item("DateiDatei")
                 End If
                 dr.BeginEdit()
-                If strDateinameOld <> "" Then
+                If strDateiname <> "" Then
                     ' File.Exists is checked first, so a missing file yields "" instead of an
                     ' error from hashing.
-                    If File.Exists(strSYSDBPfad & "\" & strDateinameOld) Then
-                        strDateinameMD5 = MD5FileHash(strSYSDBPfad & "\" & strDateinameOld)
+                    If File.Exists(strSYSDBPfad & "\" & strDateiname) Then
+                        strDateinameMD5 = MD5FileHash(strSYSDBPfad & "\" & strDateiname)
                         dr.Item("md5FGDCheck") = strDateinameMD5
                     Else
                         dr.Item("md5FGDCheck") = ""
@@ -511,14 +511,14 @@ Module modUpdateGetClientDaten
             For Each dr In dsUpdate.Tables("staProduktVersionenArtikel").Rows
                 lCountProzess = lCountProzess + 1
                 strDateinameMD5 = ""
-                strDateinameOld = ""
+                strDateiname = ""
                 If Not IsDBNull(dr.Item("ArtikelDatei")) Then
-                    strDateinameOld = dr.Item("ArtikelDatei")
+                    strDateiname = dr.Item("ArtikelDatei")
                 End If
                 dr.BeginEdit()
-                If strDateinameOld <> "" Then
-                    If File.Exists(strSYSDBPfad & "\" & strDateinameOld) Then
-                        strDateinameMD5 = MD5FileHash(strSYSDBPfad & "\" & strDateinameOld)
+                If strDateiname <> "" Then
+                    If File.Exists(strSYSDBPfad & "\" & strDateiname) Then
+                        strDateinameMD5 = MD5FileHash(strSYSDBPfad & "\" & strDateiname)
                         dr.Item("md5FGDCheck") = strDateinameMD5
                     Else
                         dr.Item("md5FGDCheck") = ""
@@ -547,16 +547,16 @@ Module modUpdateGetClientDaten
             For Each dr In dsUpdate.Tables("staProduktgruppenArtikelgruppenArtikel").Rows
                 lCountProzess = lCountProzess + 1
                 strDateinameMD5 = ""
-                strDateinameOld = ""
+                strDateiname = ""
                 If Not IsDBNull(dr.Item("ArtikelDatei")) Then
-                    strDateinameOld = dr.Item("ArtikelDatei")
+                    strDateiname = dr.Item("ArtikelDatei")
                 End If
                 'Irgendwie scheinen nicht alle PDF...
                 If dr.Item("ArtikelExt").ToString = "pdf" Or dr.Item("ArtikelExt").ToString = "fgp" Then
                     dr.BeginEdit()
-                    If strDateinameOld <> "" Then
-                        If File.Exists(strSYSDBPfad & "\" & strDateinameOld) Then
-                            strDateinameMD5 = MD5FileHash(strSYSDBPfad & "\" & strDateinameOld)
+                    If strDateiname <> "" Then
+                        If File.Exists(strSYSDBPfad & "\" & strDateiname) Then
+                            strDateinameMD5 = MD5FileHash(strSYSDBPfad & "\" & strDateiname)
                             dr.Item("md5FGDCheck") = strDateinameMD5
                         Else
                             dr.Item("md5FGDCheck") = ""
@@ -586,14 +586,14 @@ Module modUpdateGetClientDaten
             For Each dr In dsUpdate.Tables("pubRENBEDORAktuellStrasse").Rows
                 lCountProzess = lCountProzess + 1
                 strDateinameMD5 = ""
-                strDateinameOld = ""
+                strDateiname = ""
                 If Not IsDBNull(dr.Item("ArtikelDatei")) Then
-                    strDateinameOld = dr.Item("ArtikelDatei")
+                    strDateiname = dr.Item("ArtikelDatei")
                 End If
                 dr.BeginEdit()
-                If strDateinameOld <> "" Then
-                    If File.Exists(strSYSDBPfad & "\" & strDateinameOld) Then
-                        strDateinameMD5 = MD5FileHash(strSYSDBPfad & "\" & strDateinameOld)
+                If strDateiname <> "" Then
+                    If File.Exists(strSYSDBPfad & "\" & strDateiname) Then
+                        strDateinameMD5 = MD5FileHash(strSYSDBPfad & "\" & strDateiname)
                         dr.Item("md5FGDCheck") = strDateinameMD5
                     Else
                         dr.Item("md5FGDCheck") = ""
@@ -623,14 +623,14 @@ Module modUpdateGetClientDaten
             For Each dr In dsUpdate.Tables("pubRENBEDORAktuellSchiene").Rows
                 lCountProzess = lCountProzess + 1
                 strDateinameMD5 = ""
-                strDateinameOld = ""
+                strDateiname = ""
                 If Not IsDBNull(dr.Item("ArtikelDatei")) Then
-                    strDateinameOld = dr.Item("ArtikelDatei")
+                    strDateiname = dr.Item("ArtikelDatei")
                 End If
                 dr.BeginEdit()
-                If strDateinameOld <> "" Then
-                    If File.Exists(strSYSDBPfad & "\" & strDateinameOld) Then
-                        strDateinameMD5 = MD5FileHash(strSYSDBPfad & "\" & strDateinameOld)
+                If strDateiname <> "" Then
+                    If File.Exists(strSYSDBPfad & "\" & strDateiname) Then
+                        strDateinameMD5 = MD5FileHash(strSYSDBPfad & "\" & strDateiname)
                         dr.Item("md5FGDCheck") = strDateinameMD5
                     Else
                         dr.Item("md5FGDCheck") = ""

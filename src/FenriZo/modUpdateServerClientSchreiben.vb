@@ -96,7 +96,7 @@ Module modUpdateServerClientSchreiben
         Dim dtLokal As New DataTable
         Dim myColumn As DataColumn
         Dim myRow As DataRow
-        Dim clearRow As DataRow
+        Dim rowAktUpdate As DataRow
         Dim intRow As Long = 0
         Dim intNeu As Long = 0
         Dim intGeaendert As Long = 0
@@ -128,10 +128,10 @@ Module modUpdateServerClientSchreiben
             myda.Fill(dtLokal)
             dtLokal.PrimaryKey = New DataColumn() {dtLokal.Columns(strKey)}
 
-            For Each clearRow In dtUpdate.Rows
-                myRow = dtLokal.Rows.Find(clearRow.Item(strKey))
+            For Each rowAktUpdate In dtUpdate.Rows
+                myRow = dtLokal.Rows.Find(rowAktUpdate.Item(strKey))
 
-                If clearRow.Item("upDelete") = True Then
+                If rowAktUpdate.Item("upDelete") = True Then
                     If myRow IsNot Nothing Then
                         myRow.Delete()
                         intGeloescht += 1
@@ -147,7 +147,7 @@ Module modUpdateServerClientSchreiben
 
                     myRow.BeginEdit()
                     For Each myColumn In dtLokal.Columns
-                        myRow.Item(myColumn.ColumnName) = clearRow.Item(myColumn.ColumnName)
+                        myRow.Item(myColumn.ColumnName) = rowAktUpdate.Item(myColumn.ColumnName)
                     Next
                     myRow.EndEdit()
 
@@ -178,19 +178,19 @@ Module modUpdateServerClientSchreiben
     Private Sub WriteDateien(ByVal dtUpdate As DataTable)
 
         Dim arrDatei() As String = GetDateiSpalten(dtUpdate)
-        Dim clearRow As DataRow
+        Dim rowAktUpdate As DataRow
         Dim strLink As String
         Dim strDatei As String
 
         If arrDatei.Length = 0 Then Exit Sub
 
-        For Each clearRow In dtUpdate.Select("upDownload = True AND upDelete = False")
+        For Each rowAktUpdate In dtUpdate.Select("upDownload = True AND upDelete = False")
             If bgwAktCopyThread.CancellationPending = True Then Exit Sub
 
             strLink = ""
             strDatei = ""
-            If Not IsDBNull(clearRow.Item(arrDatei(0))) Then strLink = clearRow.Item(arrDatei(0))
-            If Not IsDBNull(clearRow.Item(arrDatei(1))) Then strDatei = clearRow.Item(arrDatei(1))
+            If Not IsDBNull(rowAktUpdate.Item(arrDatei(0))) Then strLink = rowAktUpdate.Item(arrDatei(0))
+            If Not IsDBNull(rowAktUpdate.Item(arrDatei(1))) Then strDatei = rowAktUpdate.Item(arrDatei(1))
 
             If strLink <> "" And strDatei <> "" Then
                 Try

@@ -113,17 +113,17 @@ Module modUpdateWBServerClientSchreiben
         Dim myRow As DataRow
         Dim serverRow As DataRow
 
-        Dim clearRows() As DataRow
-        Dim clearRow As DataRow
+        Dim rowsAktUpdate() As DataRow
+        Dim rowAktUpdate As DataRow
         Dim intRow As Long = 0
 
-        Dim dsRENBEDORUpdateWB As UpdateWebDetail
+        Dim aktUpdateWebDetail As UpdateWebDetail
 
 
-        clearRows = dsUpdate.Tables("staWoerterbuchProduktion").Select("upAenderung = True")
+        rowsAktUpdate = dsUpdate.Tables("staWoerterbuchProduktion").Select("upAenderung = True")
         frmAktLokalWebUpdate.intCopyPgbDetailValue = 0
         ' The maximum counts only rows with upAenderung set, while the loop below visits all rows.
-        frmAktLokalWebUpdate.intCopyPgbDetailMaximum = clearRows.Length
+        frmAktLokalWebUpdate.intCopyPgbDetailMaximum = rowsAktUpdate.Length
         intRow = 0
         frmAktLokalWebUpdate.strCopyPgbDetailText = ""
         frmAktLokalWebUpdate.intCopyPgbDetailValue = 0
@@ -132,9 +132,9 @@ Module modUpdateWBServerClientSchreiben
 
         subMeldung("Wörterbuch Produktion wird überprüft")
 
-        ' The loop walks every row of the table. clearRows above only supplies the progress
+        ' The loop walks every row of the table. rowsAktUpdate above only supplies the progress
         ' maximum.
-        For Each clearRow In dsUpdate.Tables("staWoerterbuchProduktion").Rows
+        For Each rowAktUpdate In dsUpdate.Tables("staWoerterbuchProduktion").Rows
 
 
             ' Cancellation is checked only once per dictionary. A download or write that has
@@ -150,7 +150,7 @@ Module modUpdateWBServerClientSchreiben
             ' The three flags are checked in order: upNeu wins over upDelete, and a row with
             ' neither flag is treated as a change. A DBNull flag makes the late-bound comparison
             ' throw.
-            If clearRow.Item("upNeu") = True Then
+            If rowAktUpdate.Item("upNeu") = True Then
                 '######################## add
 
                 '###################### download
@@ -187,9 +187,9 @@ Module modUpdateWBServerClientSchreiben
                 myRow.BeginEdit()
                 For Each myColumn In dtServer.Columns
 
-                    ' Values are copied by the destination column names. clearRow must contain
-                    ' every local column, or Item throws. Extra columns in clearRow are ignored.
-                    myRow.Item(myColumn.ColumnName) = clearRow.Item(myColumn.ColumnName)
+                    ' Values are copied by the destination column names. rowAktUpdate must contain
+                    ' every local column, or Item throws. Extra columns in rowAktUpdate are ignored.
+                    myRow.Item(myColumn.ColumnName) = rowAktUpdate.Item(myColumn.ColumnName)
 
                 Next
 
@@ -216,14 +216,14 @@ Module modUpdateWBServerClientSchreiben
                 myda.Dispose()
 
                 'Download Server
-                dsRENBEDORUpdateWB = aktRENBEDORService.UpdateWBDaten(clearRow.Item("IDWoerterbuchProduktion"), Now, Now, strName, strOrt, strMachineID, strLizenzkey, strRegistrierkey, strFreischaltkey, False)
+                aktUpdateWebDetail = aktRENBEDORService.UpdateWBDaten(rowAktUpdate.Item("IDWoerterbuchProduktion"), Now, Now, strName, strOrt, strMachineID, strLizenzkey, strRegistrierkey, strFreischaltkey, False)
 
                 ' The header row was already inserted above, before this call. If the server
                 ' answers with a message, the dictionary stays in the table without terms or
                 ' links, and "hinzugefügt" is still logged below.
-                If dsRENBEDORUpdateWB.strMeldung <> "" Then
+                If aktUpdateWebDetail.strMeldung <> "" Then
 
-                    frmAktLokalWebUpdate.strCopyTxtLogText = Now & " Wörterbuch Detail Serverabfrage wurde mit der Meldung" & vbNewLine & vbNewLine & dsRENBEDORUpdateWB.strMeldung & vbNewLine & vbNewLine & "beendet!" & vbNewLine & frmAktLokalWebUpdate.strCopyTxtLogText
+                    frmAktLokalWebUpdate.strCopyTxtLogText = Now & " Wörterbuch Detail Serverabfrage wurde mit der Meldung" & vbNewLine & vbNewLine & aktUpdateWebDetail.strMeldung & vbNewLine & vbNewLine & "beendet!" & vbNewLine & frmAktLokalWebUpdate.strCopyTxtLogText
                     frmAktLokalWebUpdate.strCopyPgbGesamtText = "Wörterbuch Serverabfrage wurde mit einer Meldung beendet (siehe Details)!"
                     frmAktLokalWebUpdate.strCopyPgbDetailText = ""
                     frmAktLokalWebUpdate.intCopyPgbDetailValue = 0
@@ -240,13 +240,13 @@ Module modUpdateWBServerClientSchreiben
                     ' OleDb binds ? placeholders by position and ignores the parameter name.
                     ' Parameters must be added in the order of the placeholders. The ID is passed
                     ' as a string whatever the column type.
-                    mynewCommand.Parameters.AddWithValue("@IDWoerterbuchProduktion", clearRow.Item("IDWoerterbuchProduktion").ToString())
+                    mynewCommand.Parameters.AddWithValue("@IDWoerterbuchProduktion", rowAktUpdate.Item("IDWoerterbuchProduktion").ToString())
                     mynewCommand.ExecuteNonQuery()
                     mynewCommand.Dispose()
 
                     strSQL = "DELETE FROM staWoerterbuchProduktionLinks WHERE IDWoerterbuchProduktion = ?"
                     mynewCommand = New OleDbCommand(strSQL, myConnData)
-                    mynewCommand.Parameters.AddWithValue("@IDWoerterbuchProduktion", clearRow.Item("IDWoerterbuchProduktion").ToString())
+                    mynewCommand.Parameters.AddWithValue("@IDWoerterbuchProduktion", rowAktUpdate.Item("IDWoerterbuchProduktion").ToString())
                     mynewCommand.ExecuteNonQuery()
                     mynewCommand.Dispose()
 
@@ -281,7 +281,7 @@ Module modUpdateWBServerClientSchreiben
                     ' The maximum is the number of downloaded terms, for example 250. intRow then
                     ' rises from 1 to 250 as rows are added. If the server data set lacks this
                     ' table, Tables returns Nothing and .Rows throws.
-                    frmAktLokalWebUpdate.intCopyPgbDetailMaximum = dsRENBEDORUpdateWB.dsServerDaten.Tables("staWoerterbuchProduktionInhalt").Rows.Count
+                    frmAktLokalWebUpdate.intCopyPgbDetailMaximum = aktUpdateWebDetail.dsServerDaten.Tables("staWoerterbuchProduktionInhalt").Rows.Count
                     frmAktLokalWebUpdate.strCopyPgbDetailText = ""
                     frmAktLokalWebUpdate.intCopyPgbDetailValue = 0
                     Application.DoEvents()
@@ -292,7 +292,7 @@ Module modUpdateWBServerClientSchreiben
                     Application.DoEvents()
                     bgwAktCopyThread.ReportProgress(0)
 
-                    For Each serverRow In dsRENBEDORUpdateWB.dsServerDaten.Tables("staWoerterbuchProduktionInhalt").Rows
+                    For Each serverRow In aktUpdateWebDetail.dsServerDaten.Tables("staWoerterbuchProduktionInhalt").Rows
 
                         myRow = dtServer.NewRow
                         myRow.BeginEdit()
@@ -349,7 +349,7 @@ Module modUpdateWBServerClientSchreiben
 
                     intRow = 0
                     frmAktLokalWebUpdate.intCopyPgbDetailValue = 0
-                    frmAktLokalWebUpdate.intCopyPgbDetailMaximum = dsRENBEDORUpdateWB.dsServerDaten.Tables("staWoerterbuchProduktionLinks").Rows.Count
+                    frmAktLokalWebUpdate.intCopyPgbDetailMaximum = aktUpdateWebDetail.dsServerDaten.Tables("staWoerterbuchProduktionLinks").Rows.Count
                     frmAktLokalWebUpdate.strCopyPgbDetailText = ""
                     frmAktLokalWebUpdate.intCopyPgbDetailValue = 0
                     Application.DoEvents()
@@ -360,7 +360,7 @@ Module modUpdateWBServerClientSchreiben
                     Application.DoEvents()
                     bgwAktCopyThread.ReportProgress(0)
 
-                    For Each serverRow In dsRENBEDORUpdateWB.dsServerDaten.Tables("staWoerterbuchProduktionLinks").Rows
+                    For Each serverRow In aktUpdateWebDetail.dsServerDaten.Tables("staWoerterbuchProduktionLinks").Rows
 
                         myRow = dtServer.NewRow
                         myRow.BeginEdit()
@@ -392,33 +392,33 @@ Module modUpdateWBServerClientSchreiben
 
                 End If
 
-                subMeldung("Wörterbuch Produktion " & clearRow.Item("Bezeichnung") & " hinzugefügt")
-            ElseIf clearRow.Item("upDelete") = True Then
+                subMeldung("Wörterbuch Produktion " & rowAktUpdate.Item("Bezeichnung") & " hinzugefügt")
+            ElseIf rowAktUpdate.Item("upDelete") = True Then
 
                 ' The header is deleted before its terms and links. Each statement runs on its own
                 ' without a surrounding transaction.
                 strSQL = "DELETE FROM staWoerterbuchProduktion WHERE IDWoerterbuchProduktion = ?"
                 mynewCommand = New OleDbCommand(strSQL, myConnData)
-                mynewCommand.Parameters.AddWithValue("@IDWoerterbuchProduktion", clearRow.Item("IDWoerterbuchProduktion").ToString())
+                mynewCommand.Parameters.AddWithValue("@IDWoerterbuchProduktion", rowAktUpdate.Item("IDWoerterbuchProduktion").ToString())
                 mynewCommand.ExecuteNonQuery()
                 mynewCommand.Dispose()
 
                 strSQL = "DELETE FROM staWoerterbuchProduktionInhalt WHERE IDWoerterbuchProduktion = ?"
                 mynewCommand = New OleDbCommand(strSQL, myConnData)
-                mynewCommand.Parameters.AddWithValue("@IDWoerterbuchProduktion", clearRow.Item("IDWoerterbuchProduktion").ToString())
+                mynewCommand.Parameters.AddWithValue("@IDWoerterbuchProduktion", rowAktUpdate.Item("IDWoerterbuchProduktion").ToString())
                 mynewCommand.ExecuteNonQuery()
                 mynewCommand.Dispose()
 
                 strSQL = "DELETE FROM staWoerterbuchProduktionLinks WHERE IDWoerterbuchProduktion = ?"
                 mynewCommand = New OleDbCommand(strSQL, myConnData)
-                mynewCommand.Parameters.AddWithValue("@IDWoerterbuchProduktion", clearRow.Item("IDWoerterbuchProduktion").ToString())
+                mynewCommand.Parameters.AddWithValue("@IDWoerterbuchProduktion", rowAktUpdate.Item("IDWoerterbuchProduktion").ToString())
                 mynewCommand.ExecuteNonQuery()
                 mynewCommand.Dispose()
 
                 intRow += 1
                 frmAktLokalWebUpdate.intCopyPgbDetailValue = intRow
 
-                subMeldung("Wörterbuch Produktion " & clearRow.Item("Bezeichnung") & " gelöscht")
+                subMeldung("Wörterbuch Produktion " & rowAktUpdate.Item("Bezeichnung") & " gelöscht")
 
             Else
 
@@ -429,7 +429,7 @@ Module modUpdateWBServerClientSchreiben
                     strSQL &= " WHERE IDWoerterbuchProduktion = ?"
 
                     mynewCommand = New OleDbCommand(strSQL, myConnData)
-                    mynewCommand.Parameters.AddWithValue("@IDWoerterbuchProduktion", clearRow.Item("IDWoerterbuchProduktion").ToString())
+                    mynewCommand.Parameters.AddWithValue("@IDWoerterbuchProduktion", rowAktUpdate.Item("IDWoerterbuchProduktion").ToString())
 
                     dtServer.Dispose()
                     dtServer = New DataTable
@@ -458,7 +458,7 @@ Module modUpdateWBServerClientSchreiben
                         ' The row becomes Modified, and Update sends an UPDATE that compares the
                         ' original values in its WHERE clause. If the stored row changed in the
                         ' meantime, Update throws a concurrency exception.
-                        myRow.Item(myColumn.ColumnName) = clearRow.Item(myColumn.ColumnName)
+                        myRow.Item(myColumn.ColumnName) = rowAktUpdate.Item(myColumn.ColumnName)
 
                     Next
 
@@ -481,27 +481,27 @@ Module modUpdateWBServerClientSchreiben
 
                     ' Terms and links are downloaded again only when upDownload is set. Otherwise
                     ' only the header row changes.
-                    If clearRow.Item("upDownload") = True Then
+                    If rowAktUpdate.Item("upDownload") = True Then
 
 
                         '###################### download
 
                         'Server online Daten holen
-                        dsRENBEDORUpdateWB = aktRENBEDORService.UpdateWBDaten(clearRow.Item("IDWoerterbuchProduktion"), Now, Now, strName, strOrt, strMachineID, strLizenzkey, strRegistrierkey, strFreischaltkey, False)
+                        aktUpdateWebDetail = aktRENBEDORService.UpdateWBDaten(rowAktUpdate.Item("IDWoerterbuchProduktion"), Now, Now, strName, strOrt, strMachineID, strLizenzkey, strRegistrierkey, strFreischaltkey, False)
 
                         ' A non-empty server message skips the replacement, so the old terms and
                         ' links stay. Unlike the add branch, the message is not logged here.
-                        If dsRENBEDORUpdateWB.strMeldung = "" Then
+                        If aktUpdateWebDetail.strMeldung = "" Then
 
                             strSQL = "DELETE FROM staWoerterbuchProduktionInhalt WHERE IDWoerterbuchProduktion = ?"
                             mynewCommand = New OleDbCommand(strSQL, myConnData)
-                            mynewCommand.Parameters.AddWithValue("@IDWoerterbuchProduktion", clearRow.Item("IDWoerterbuchProduktion").ToString())
+                            mynewCommand.Parameters.AddWithValue("@IDWoerterbuchProduktion", rowAktUpdate.Item("IDWoerterbuchProduktion").ToString())
                             mynewCommand.ExecuteNonQuery()
                             mynewCommand.Dispose()
 
                             strSQL = "DELETE FROM staWoerterbuchProduktionLinks WHERE IDWoerterbuchProduktion = ?"
                             mynewCommand = New OleDbCommand(strSQL, myConnData)
-                            mynewCommand.Parameters.AddWithValue("@IDWoerterbuchProduktion", clearRow.Item("IDWoerterbuchProduktion").ToString())
+                            mynewCommand.Parameters.AddWithValue("@IDWoerterbuchProduktion", rowAktUpdate.Item("IDWoerterbuchProduktion").ToString())
                             mynewCommand.ExecuteNonQuery()
                             mynewCommand.Dispose()
 
@@ -530,7 +530,7 @@ Module modUpdateWBServerClientSchreiben
 
                             intRow = 0
                             frmAktLokalWebUpdate.intCopyPgbDetailValue = 0
-                            frmAktLokalWebUpdate.intCopyPgbDetailMaximum = dsRENBEDORUpdateWB.dsServerDaten.Tables("staWoerterbuchProduktionInhalt").Rows.Count
+                            frmAktLokalWebUpdate.intCopyPgbDetailMaximum = aktUpdateWebDetail.dsServerDaten.Tables("staWoerterbuchProduktionInhalt").Rows.Count
                             frmAktLokalWebUpdate.strCopyPgbDetailText = ""
                             frmAktLokalWebUpdate.intCopyPgbDetailValue = 0
                             Application.DoEvents()
@@ -541,7 +541,7 @@ Module modUpdateWBServerClientSchreiben
                             Application.DoEvents()
                             bgwAktCopyThread.ReportProgress(0)
 
-                            For Each serverRow In dsRENBEDORUpdateWB.dsServerDaten.Tables("staWoerterbuchProduktionInhalt").Rows
+                            For Each serverRow In aktUpdateWebDetail.dsServerDaten.Tables("staWoerterbuchProduktionInhalt").Rows
 
                                 myRow = dtServer.NewRow
                                 myRow.BeginEdit()
@@ -594,7 +594,7 @@ Module modUpdateWBServerClientSchreiben
 
                             intRow = 0
                             frmAktLokalWebUpdate.intCopyPgbDetailValue = 0
-                            frmAktLokalWebUpdate.intCopyPgbDetailMaximum = dsRENBEDORUpdateWB.dsServerDaten.Tables("staWoerterbuchProduktionLinks").Rows.Count
+                            frmAktLokalWebUpdate.intCopyPgbDetailMaximum = aktUpdateWebDetail.dsServerDaten.Tables("staWoerterbuchProduktionLinks").Rows.Count
                             frmAktLokalWebUpdate.strCopyPgbDetailText = ""
                             frmAktLokalWebUpdate.intCopyPgbDetailValue = 0
                             Application.DoEvents()
@@ -605,7 +605,7 @@ Module modUpdateWBServerClientSchreiben
                             Application.DoEvents()
                             bgwAktCopyThread.ReportProgress(0)
 
-                            For Each serverRow In dsRENBEDORUpdateWB.dsServerDaten.Tables("staWoerterbuchProduktionLinks").Rows
+                            For Each serverRow In aktUpdateWebDetail.dsServerDaten.Tables("staWoerterbuchProduktionLinks").Rows
 
                                 myRow = dtServer.NewRow
                                 myRow.BeginEdit()
@@ -639,7 +639,7 @@ Module modUpdateWBServerClientSchreiben
 
                     End If
 
-                    subMeldung("Wörterbuch Produktion " & clearRow.Item("Bezeichnung") & " geändert")
+                    subMeldung("Wörterbuch Produktion " & rowAktUpdate.Item("Bezeichnung") & " geändert")
                 End If
 
             End If

@@ -141,8 +141,8 @@ Module modUpdateWebStart
         Dim datCopyStart As Date
         Dim strCopyStartText As String
         Dim strCopyEndetext As String
-        Dim lngCopyPgbGesamtValue As Long
-        Dim lngCopyEndePgb As Long
+        Dim lngLogLaengeEnde As Long
+        Dim lngLogLaengeStart As Long
 
         'Lizenzen abarbeiten
         strSYSMachineID = GetMachineID()
@@ -220,7 +220,7 @@ Module modUpdateWebStart
             ' lands before it, so the growth in length counts exactly those new characters. For
             ' example, 100 characters before the call and 160 after means the first 60 characters
             ' are this group's server log.
-            lngCopyEndePgb = frmAktLokalWebUpdate.strCopyTxtLogText.Length
+            lngLogLaengeStart = frmAktLokalWebUpdate.strCopyTxtLogText.Length
 
             frmAktLokalWebUpdate.strCopyDGIDProduktgruppe = rowUpdLizenz.Item("IDProduktgruppe")
             System.Windows.Forms.Application.DoEvents()
@@ -250,7 +250,7 @@ Module modUpdateWebStart
                 aktWebdatenAbo = GetWebdatenAbo(frmAktLokalWebUpdate, bgwCopyThread, strSYSMachineID, rowUpdLizenz.Item("IDProduktgruppe"), datWebStart, datLetzterStichtag, "INFO", "INFO", "AAAAA-BBBBB-CCCCC-DDDDD-EEEEE-FFFFF", "FFFFF-AAAAA-BBBBB-CCCCC-DDDDD-EEEEE", "EEEEE-FFFFF-AAAAA-BBBBB-CCCCC-DDDDD", "", True)
             End If
             strCopyEndetext = frmAktLokalWebUpdate.strCopyTxtLogText
-            lngCopyPgbGesamtValue = frmAktLokalWebUpdate.strCopyTxtLogText.Length
+            lngLogLaengeEnde = frmAktLokalWebUpdate.strCopyTxtLogText.Length
 
             frmAktLokalWebUpdate.strCopyDGIDProduktgruppe = rowUpdLizenz.Item("IDProduktgruppe")
             System.Windows.Forms.Application.DoEvents()
@@ -260,9 +260,9 @@ Module modUpdateWebStart
             ' group's exchange, which are the newest ones at the front. This holds only while
             ' every write during the exchange adds to the front. If the text ever got shorter, the
             ' length would be negative and Substring would throw.
-            frmAktLokalWebUpdate.strCopyDGMeldung = strCopyEndetext.Substring(0, lngCopyPgbGesamtValue - lngCopyEndePgb)
+            frmAktLokalWebUpdate.strCopyDGMeldung = strCopyEndetext.Substring(0, lngLogLaengeEnde - lngLogLaengeStart)
             System.Windows.Forms.Application.DoEvents()
-            MakeLizenzMeldung(rowUpdLizenz.Item("IDProduktgruppe"), "durchgeführt", strCopyEndetext.Substring(0, lngCopyPgbGesamtValue - lngCopyEndePgb))
+            MakeLizenzMeldung(rowUpdLizenz.Item("IDProduktgruppe"), "durchgeführt", strCopyEndetext.Substring(0, lngLogLaengeEnde - lngLogLaengeStart))
             bgwCopyThread.ReportProgress(0)
             System.Windows.Forms.Application.DoEvents()
 
@@ -301,7 +301,7 @@ Module modUpdateWebStart
                             datLetzterStichtag = GetLetzterStichtag(Now())
 
                             frmAktLokalWebUpdate.strCopyTxtLogText = Now() & " Update der Einzelbezugs-Lizenz: " & rowUpdLizenz.Item("Lizenzkey") & vbCrLf & vbCrLf & frmAktLokalWebUpdate.strCopyTxtLogText
-                            lngCopyEndePgb = frmAktLokalWebUpdate.strCopyTxtLogText.Length
+                            lngLogLaengeStart = frmAktLokalWebUpdate.strCopyTxtLogText.Length
                             ' All single-user licences share one status row keyed "Einzel". Its
                             ' status shows the last licence processed, and the messages of all
                             ' licences build up in it.
@@ -323,15 +323,15 @@ Module modUpdateWebStart
                             ' Same counting as for the groups: the current length minus the length
                             ' after the start line is the size of this licence's newest-first log
                             ' block.
-                            lngCopyPgbGesamtValue = frmAktLokalWebUpdate.strCopyTxtLogText.Length
+                            lngLogLaengeEnde = frmAktLokalWebUpdate.strCopyTxtLogText.Length
 
                             ' The end line goes in after the block was measured, so it stays out
                             ' of the message passed to MakeLizenzMeldung.
                             frmAktLokalWebUpdate.strCopyTxtLogText = vbCrLf & Now() & " Ende Update der Einzelbezugs-Lizenz: " & rowUpdLizenz.Item("Lizenzkey") & vbCrLf & frmAktLokalWebUpdate.strCopyTxtLogText
                             frmAktLokalWebUpdate.strCopyDGIDProduktgruppe = "Einzel"
                             frmAktLokalWebUpdate.strCopyDGStatus = "durchgeführt"
-                            frmAktLokalWebUpdate.strCopyDGMeldung = strCopyEndetext.Substring(0, lngCopyPgbGesamtValue - lngCopyEndePgb)
-                            MakeLizenzMeldung("Einzel", "durchgeführt", strCopyEndetext.Substring(0, lngCopyPgbGesamtValue - lngCopyEndePgb))
+                            frmAktLokalWebUpdate.strCopyDGMeldung = strCopyEndetext.Substring(0, lngLogLaengeEnde - lngLogLaengeStart)
+                            MakeLizenzMeldung("Einzel", "durchgeführt", strCopyEndetext.Substring(0, lngLogLaengeEnde - lngLogLaengeStart))
                             bgwCopyThread.ReportProgress(0)
                             System.Windows.Forms.Application.DoEvents()
                         Else

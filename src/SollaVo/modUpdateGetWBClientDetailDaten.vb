@@ -82,8 +82,8 @@ Module modUpdateGetWBClientDetailDaten
     ''' given counts. Example: CountBegriffe 5 with 4 content rows marks a change.
     ''' </summary>
     Private Sub GetWoerterbuchProduktionCount(ByVal strIDWoerterbuchProduktion As String, _
-                                                ByVal intAnzahlInhalt As Long, _
-                                                ByVal intAnzahlLinks As Long, _
+                                                ByVal lngAnzahlInhalt As Long, _
+                                                ByVal lngAnzahlLinks As Long, _
                                                 ByRef bolAktAenderung As Boolean)
 
         Dim sql As String
@@ -109,7 +109,7 @@ Module modUpdateGetWBClientDetailDaten
         End Try
 
         ' Query errors are swallowed and leave the table empty, so the count is then 0.
-        If dtInhalt.Rows.Count <> intAnzahlInhalt Then
+        If dtInhalt.Rows.Count <> lngAnzahlInhalt Then
             bolAktAenderung = True
         End If
 
@@ -131,7 +131,7 @@ Module modUpdateGetWBClientDetailDaten
             myCommand.Dispose()
         End Try
 
-        If dtLinks.Rows.Count <> intAnzahlLinks Then
+        If dtLinks.Rows.Count <> lngAnzahlLinks Then
             bolAktAenderung = True
         End If
 

@@ -34,7 +34,7 @@ Public Class DatenImportTests
 
 End Class
 
-Friend Module F3Hilfe
+Friend Module FenriZoTestHilfe
 
     ' Data folder with one product group and its licence L1, as the settings dialog and the update read it.
     Friend Function DatenordnerMitLizenzen() As String
