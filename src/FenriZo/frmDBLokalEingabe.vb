@@ -81,7 +81,7 @@ Public Class frmDBLokalEingabe
             strSQL = strSQL & " FROM staLizenzen"
             dbcom = New System.Data.OleDb.OleDbCommand(strSQL, dbConn)
             da = New System.Data.OleDb.OleDbDataAdapter(dbcom)
-            ' Fill adds to the rows dtLizenz holds, so the licences of a folder read before go first.
+            ' Fill adds to the rows dtLizenz holds, so the licences of a folder read before are cleared first.
             dtLizenz.Clear()
             da.Fill(dtLizenz)
             dtLizenz.DefaultView.Sort = "FreischaltungAm ASC"
@@ -232,8 +232,7 @@ Public Class frmDBLokalEingabe
         If bolHeadclick Then
             bolHeadclick = False
         Else
-            ' Row is an Integer, and its GetHashCode is the row index itself.
-            openLizenz(dgLizenzen.Columns(0).CellValue(dgLizenzen.Row.GetHashCode).ToString)
+            openLizenz(dgLizenzen.Columns(0).CellValue(dgLizenzen.Row).ToString)
         End If
     End Sub
 

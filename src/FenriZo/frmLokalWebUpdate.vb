@@ -1,11 +1,7 @@
 Imports System.Data.OleDb
 Imports System.ComponentModel
 Imports System.IO
-Imports System.Threading
-Imports System.Runtime.InteropServices
-Imports System.Runtime.CompilerServices
 Imports Microsoft.VisualBasic
-Imports Microsoft.VisualBasic.Logging
 ''' <summary>
 ''' Formular für das lokale Web-Update
 ''' </summary>
@@ -335,31 +331,28 @@ Public Class frmLokalWebUpdate
     ''' </summary>
     Private Sub bgwCopyThread_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bgwCopyThread.DoWork
         Try
-            Try
-                ' Resets the hand-off fields so values from an earlier run are not shown again.
-                strCopyTxtLogText = ""
-                strCopyPgbGesamtText = ""
-                intCopyPgbGesamtValue = 0
-                strCopyPgbDetailText = ""
-                intCopyPgbDetailValue = 0
-                intCopyPgbDetailMaximum = 0
-                strCopyPgbDetailFileText = ""
-                intCopyPgbDetailFileValue = 0
-                intCopyPgbDetailFileMaximum = 0
-                ' The bar belongs to the UI thread, so it is reset there.
-                Me.Invoke(New MethodInvoker(Sub()
-                                                pgbFile.Text = ""
-                                                pgbFile.Value = 0
-                                                pgbFile.Maximum = 0
-                                            End Sub))
-                UpdateWebStart(Me, bgwCopyThread, bolNeueDaten)
-                e.Cancel = bgwCopyThread.CancellationPending
-            Catch ex As Exception
-                MessageBox.Show(ex.Message)
-                bolCopyFehler = True
-                Throw
-            End Try
-        Finally
+            ' Resets the hand-off fields so values from an earlier run are not shown again.
+            strCopyTxtLogText = ""
+            strCopyPgbGesamtText = ""
+            intCopyPgbGesamtValue = 0
+            strCopyPgbDetailText = ""
+            intCopyPgbDetailValue = 0
+            intCopyPgbDetailMaximum = 0
+            strCopyPgbDetailFileText = ""
+            intCopyPgbDetailFileValue = 0
+            intCopyPgbDetailFileMaximum = 0
+            ' The bar belongs to the UI thread, so it is reset there.
+            Me.Invoke(New MethodInvoker(Sub()
+                                            pgbFile.Text = ""
+                                            pgbFile.Value = 0
+                                            pgbFile.Maximum = 0
+                                        End Sub))
+            UpdateWebStart(Me, bgwCopyThread, bolNeueDaten)
+            e.Cancel = bgwCopyThread.CancellationPending
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+            bolCopyFehler = True
+            Throw
         End Try
     End Sub
     ''' <summary>
@@ -404,17 +397,13 @@ Public Class frmLokalWebUpdate
     ''' and file bars are reset, and pgbGesamt keeps its last text.
     ''' </summary>
     Private Sub bgwCopyThread_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwCopyThread.RunWorkerCompleted
-        Dim result As String = String.Empty
         If e.Cancelled Then
-            result = "Operation Cancelled"
             butBeenden.Text = "Beenden"
             butBeenden.Appearance.Image = My.Resources.picCloseWindow32
         ElseIf e.Error IsNot Nothing Then
-            result = "Operation Error " & e.Error.Message
             butBeenden.Text = "Beenden"
             butBeenden.Appearance.Image = My.Resources.picCloseWindow32
         Else
-            result = "Operation Sucessfull"
             butBeenden.Text = "Weiter"
             butBeenden.Appearance.Image = My.Resources.picOk32
         End If
@@ -569,7 +558,7 @@ Public Class frmLokalWebUpdate
             For Each curDC In dtUpdateLizenzenListe.Columns
                 Select Case curDC.Caption
                     ' Replaces DBNull with "" so later code can read these fields as strings.
-                    Case "Registrierung", "Registrierung", "Freischaltung", "LizenzkeyZusatz"
+                    Case "Registrierung", "Freischaltung", "LizenzkeyZusatz"
                         If IsDBNull(curDR.Item(curDC.Caption)) Then
                             curDR.Item(curDC.Caption) = ""
                         End If
@@ -626,7 +615,7 @@ Public Class frmLokalWebUpdate
         e.Layout.Override.RowSelectors = Infragistics.Win.DefaultableBoolean.False
         e.Layout.Override.MaxSelectedRows = 1
         e.Layout.Override.CellClickAction = Infragistics.Win.UltraWinGrid.CellClickAction.RowSelect
-        e.Layout.Override.RowAppearance.BackColor = Color.FromArgb(245, 245, 245)
+        e.Layout.Override.RowAppearance.BackColor = Color.WhiteSmoke
         e.Layout.Override.RowAlternateAppearance.BackColor = Color.FromArgb(245, 245, 224)
 
         ' Hides IDs and license fields, columns 0 to 8. Column 9 is Bezeichnung, shown as

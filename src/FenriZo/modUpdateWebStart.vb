@@ -71,7 +71,7 @@ Module modUpdateWebStart
                 rowUpdLizenz.BeginEdit()
                 For Each colUpdLizenz In dtLokaleLizenzen.Columns
                     Select Case colUpdLizenz.Caption
-                        Case "Registrierung", "Registrierung", "Freischaltung", "LizenzkeyZusatz"
+                        Case "Registrierung", "Freischaltung", "LizenzkeyZusatz"
                             If IsDBNull(rowUpdLizenz.Item(colUpdLizenz.Caption)) Then
                                 rowUpdLizenz.Item(colUpdLizenz.Caption) = ""
                             End If
@@ -96,7 +96,7 @@ Module modUpdateWebStart
                 rowUpdLizenz.BeginEdit()
                 For Each colUpdLizenz In dtLokaleAppLizenzen.Columns
                     Select Case colUpdLizenz.Caption
-                        Case "Registrierung", "Registrierung", "Freischaltung"
+                        Case "Registrierung", "Freischaltung"
                             If IsDBNull(rowUpdLizenz.Item(colUpdLizenz.Caption)) Then
                                 rowUpdLizenz.Item(colUpdLizenz.Caption) = ""
                             End If
@@ -134,9 +134,7 @@ Module modUpdateWebStart
         Dim datWebStart As Date
         Dim datLetzterStichtag As Date
         Dim aktWebdatenAbo As Aktivierung
-        Dim aktiviertAbo As Boolean
         Dim aktWebdatenEinzel As Aktivierung
-        Dim aktiviertEinzel As Boolean
         Dim bolAbo As Boolean
         Dim datCopyStart As Date
         Dim strCopyStartText As String
@@ -236,9 +234,7 @@ Module modUpdateWebStart
             ' bound to this machine. Every other row takes the content-only path.
             If bolAbo Then
                 aktWebdatenAbo = GetWebdatenAbo(frmAktLokalWebUpdate, bgwCopyThread, strSYSMachineID, rowUpdLizenz.Item("IDProduktgruppe"), datWebStart, datLetzterStichtag, rowUpdLizenz.Item("Name"), rowUpdLizenz.Item("Ort"), rowUpdLizenz.Item("Lizenzkey"), rowUpdLizenz.Item("Registrierung"), rowUpdLizenz.Item("Freischaltung"), rowUpdLizenz.Item("LizenzkeyZusatz"), False)
-                aktiviertAbo = aktWebdatenAbo.bolNeueDaten
-
-                If aktiviertAbo Then
+                If aktWebdatenAbo.bolNeueDaten Then
                     bolNeueDaten = True
                     ' Only the full path stores a date, and only for the licence row it ran for.
                     ' IDLizenzen is always set here because bolAbo needs a licence key.
@@ -313,9 +309,7 @@ Module modUpdateWebStart
                             System.Windows.Forms.Application.DoEvents()
 
                             aktWebdatenEinzel = GetWebdatenEinzel(frmAktLokalWebUpdate, bgwCopyThread, strSYSMachineID, rowUpdLizenz.Item("Name"), rowUpdLizenz.Item("Ort"), rowUpdLizenz.Item("Lizenzkey"), rowUpdLizenz.Item("Registrierung"), rowUpdLizenz.Item("Freischaltung"))
-                            aktiviertEinzel = aktWebdatenEinzel.bolNeueDaten
-
-                            If aktiviertEinzel Then
+                            If aktWebdatenEinzel.bolNeueDaten Then
                                 bolNeueDaten = True
                                 SetDBLastAppUpdateDatum(rowUpdLizenz.Item("IDAppLizenzen"), Now())
                             End If
@@ -590,7 +584,6 @@ Module modUpdateWebStart
                     '8. Schritt setzen Klientenabfrage beim Server wird geprüft XML wird ausgewertet
                     WriteUpdateServerClient(dsUpdateDaten, frmAktLokalWebUpdate, bgwCopyThread, objRenbedorService, datStichdatum, datLetztesStichdatum, strName, strOrt, strMachineID, strLizenzkey, strRegistrierkey, strFreischaltkey, bolNurInhalt)
 
-                    frmAktLokalWebUpdate.strCopyTxtLogText = frmAktLokalWebUpdate.strCopyTxtLogText
                     bgwCopyThread.ReportProgress(0)
                     System.Windows.Forms.Application.DoEvents()
 
@@ -821,7 +814,6 @@ Module modUpdateWebStart
                         '7. Schritt setzen Klientenabfrage beim Server wird geprüft XML wird ausgewertet
                         '8. Schritt setzen Klientenabfrage beim Server wird geprüft XML wird ausgewertet
                         WriteUpdateAppServerClient(dsUpdateDaten, frmAktLokalWebUpdate, bgwCopyThread, objRenbedorService, strName, strOrt, strMachineID, strLizenzkey, strRegistrierkey, strFreischaltkey)
-                        frmAktLokalWebUpdate.strCopyTxtLogText = frmAktLokalWebUpdate.strCopyTxtLogText
                         bgwCopyThread.ReportProgress(0)
                         System.Windows.Forms.Application.DoEvents()
 
@@ -984,7 +976,6 @@ Module modUpdateWebStart
                     '7. Schritt setzen Klientenabfrage beim Server wird geprüft XML wird ausgewertet
                     '8. Schritt setzen Klientenabfrage beim Server wird geprüft XML wird ausgewertet
                     WriteUpdateWBServerClient(dsWBUpdateDaten, frmAktLokalWebUpdate, bgwCopyThread, aktRENBEDORService, strMachineID, strName, strOrt, strLizenzkey, strRegistrierkey, strFreischaltkey)
-                    frmAktLokalWebUpdate.strCopyTxtLogText = frmAktLokalWebUpdate.strCopyTxtLogText
                     bgwCopyThread.ReportProgress(0)
                     System.Windows.Forms.Application.DoEvents()
 

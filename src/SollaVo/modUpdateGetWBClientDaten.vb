@@ -80,17 +80,13 @@ Module modUpdateGetWBClientDaten
 
         dsUpdate.Tables.Add("staWoerterbuchProduktion")
 
-        Dim dtWoerterbuchProduktion As DataTable
         ' Filling once before the loop gives the table its columns even when dtApp has no rows.
         GetWoerterbuchProduktion("", dsUpdate.Tables("staWoerterbuchProduktion"))
 
         ' The table has no primary key, so an ID referenced by several app articles yields one row
         ' per reference.
         For Each myDataRow In dtApp.Rows
-            dtWoerterbuchProduktion = New DataTable
             GetWoerterbuchProduktion(myDataRow.Item("IDWoerterbuchProduktion"), dsUpdate.Tables("staWoerterbuchProduktion"))
-            dsUpdate.Tables("staWoerterbuchProduktion").Merge(dtWoerterbuchProduktion)
-            dtWoerterbuchProduktion.Dispose()
         Next
 
     End Sub
